@@ -1,0 +1,31 @@
+namespace simtra_gui.My
+{
+	[global::System.Runtime.CompilerServices.CompilerGenerated()]
+	[global::System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "16.0.0.0")]
+	internal sealed partial class MySettings : global::System.Configuration.ApplicationSettingsBase
+	{
+		
+		private static MySettings defaultInstance = ((MySettings)(global::System.Configuration.ApplicationSettingsBase.Synchronized(new MySettings())));
+		
+		public static MySettings Default {
+			get {
+				return defaultInstance;
+			}
+		}
+	}
+}
+
+namespace simtra_gui.My
+{
+	[global::Microsoft.VisualBasic.HideModuleName()]
+	[global::System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "16.0.0.0")]
+	internal static class MySettingsProperty
+	{
+		[global::System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")]
+		internal static global::simtra_gui.My.MySettings Settings {
+			get {
+				return global::simtra_gui.My.MySettings.Default;
+			}
+		}
+	}
+}
