@@ -43,5 +43,16 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public Property FirstUseDate() As Date
+            Get
+                Return CType(Me("FirstUseDate"),Date)
+            End Get
+            Set
+                Me("FirstUseDate") = value
+            End Set
+        End Property
     End Class
 End Namespace

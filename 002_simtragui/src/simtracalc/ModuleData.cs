@@ -196,6 +196,8 @@ namespace simtracalc
                     Hcham = new double[1][,,];  // index -> chamber surfaces
                     Hcham[0] = new double[Ncham_x - 1 + 1, Ncham_y - 1 + 1, 7 - 1 + 1];
                     Hrho = new double[Ncham_rho - 1 + 1 , 7 - 1 + 1];
+                    chamberWallNames = new string[1] { "monitor" };
+                    chamberWallIndividualData.Add(new List<double[]>());
                     break;
             }
 
@@ -722,7 +724,7 @@ namespace simtracalc
             allSurfaces.Append("\r\n");
             // surfaces.txt lists every magnetron surface followed by every extra-object surface,
             // in the same order as the counter.
-            if (ModuleBegin.sourceType != 0)
+            if (ModuleBegin.sourceType > 0)
             {
                 for (int i = 0, loopTo16 = ModuleBegin.magnetron.vlakkenlijst.GetUpperBound(0); i <= loopTo16; i++)
                 {

@@ -443,6 +443,10 @@ namespace simtracalc
             ModuleTrans.noEnergyLoss = false;
             ModuleBegin.eigenU_s = false;
             ModuleBegin.V_acceleration = 0d;
+            ModuleBegin.partialSave = false;
+            ModuleBegin.racetrackType = -10;
+            // Every chamber has at most 6 walls; saveDepositionWall replaces this with its own.
+            ModuleData.saveDepCham = new bool[6];
 
             moduleConfiguratie.metDetectoren = false;
             moduleConfiguratie.PosOrUitBestand = false;
@@ -528,13 +532,10 @@ namespace simtracalc
                                 case "outputfolder":
                                     {
                                         // A folder path with spaces arrives as several fields,
-                                        // which are joined again. Each field gets a leading space,
-                                        // and outputpad starts empty for that.
+                                        // which are joined again with single spaces.
                                         if (values.Length > 2)
                                         {
-                                            int loopTo = Information.UBound(values, 1);
-                                            for (int i = 1; i <= loopTo; i++)
-                                                outputpad = outputpad + " " + values[i];
+                                            outputpad = string.Join(" ", values, 1, values.Length - 1);
                                         }
                                         else
                                         {
@@ -595,7 +596,7 @@ namespace simtracalc
                                     {
                                         PTable periodicTable = new PTable();
                                         int nEl = periodicTable.Nel;
-                                        for (int i = 1; i <= nEl; i++)
+                                        for (int i = 0; i < nEl; i++)
                                         {
                                             // The symbol must match exactly, including case. An
                                             // unknown symbol leaves gasElement unrecorded, so the
@@ -701,7 +702,7 @@ namespace simtracalc
                                     {
                                         PTable periodicTable = new PTable();
                                         int nEl = periodicTable.Nel;
-                                        for (int i = 1; i <= nEl; i++)
+                                        for (int i = 0; i < nEl; i++)
                                         {
                                             if (Operators.CompareString(periodicTable.EData[i].symbol, values[1], false) == 0)
                                             {
@@ -910,12 +911,15 @@ namespace simtracalc
 
                                 case "srimfile":
                                     {
-                                        int loopTo4 = Information.UBound(values, 1);
-                                        for (int i = 1; i <= loopTo4; i++)
-                                            ModuleBegin.bestandSRIM = ModuleBegin.bestandSRIM + " " + values[i];
+                                        ModuleBegin.bestandSRIM = string.Join(" ", values, 1, values.Length - 1);
                                         inputFields.Add("srimFile");
                                         break;
                                     }
+
+                                case "sputteredenergy":
+                                    ModuleBegin.E_sput = Conversions.ToDouble(values[1]);
+                                    inputFields.Add("sputteredEnergy");
+                                    break;
 
                                 case "maxionenergy":
                                     ModuleBegin.E_ion = Conversions.ToDouble(values[1]);
@@ -988,9 +992,7 @@ namespace simtracalc
                                     {
                                         if (values.Length > 2)
                                         {
-                                            int loopTo2 = Information.UBound(values, 1);
-                                            for (int i = 1; i <= loopTo2; i++)
-                                                ModuleBegin.bestandRaceTrack = ModuleBegin.bestandRaceTrack + " " + values[i];
+                                            ModuleBegin.bestandRaceTrack = string.Join(" ", values, 1, values.Length - 1);
                                         }
                                         else
                                         {

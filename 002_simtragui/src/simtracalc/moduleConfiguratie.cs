@@ -966,7 +966,7 @@ namespace simtracalc
             // The magnetron and every detector or extra object each shrink s themselves when they
             // are hit closer. The later assignment therefore marks the target that owns the
             // nearest hit found so far.
-            if (ModuleBegin.sourceType != simulatietype.puntsource && ModuleBegin.magnetron.Geraakt())
+            if (ModuleBegin.sourceType > simulatietype.puntsource && ModuleBegin.magnetron.Geraakt())
             {
                 moduleConfiguratie.doelwit = 2;
             }
