@@ -44,9 +44,8 @@ namespace simtracalc.Tests
         /// A change "key values" replaces the line of that key (the line after it too, for
         /// "shapeChamber key|dimensions"), "-key" drops it, and a new key goes before the source.
         /// </summary>
-        internal static bool Run(out string output, params string[] changes)
+        internal static bool Run(out string output, out string log, params string[] changes)
         {
-            TrialDialog.Pass();
             string dir = Path.Combine(Path.GetTempPath(), "simtra_" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(dir);
             string outputFolder = Path.Combine(dir, "out");
@@ -64,13 +63,34 @@ namespace simtracalc.Tests
             }
             string input = Path.Combine(dir, "in.sin");
             File.WriteAllLines(input, lines.Select(l => l.Replace("OUT", outputFolder)));
-            return SIMTRAcalculation.runSimulation(AppDomain.CurrentDomain.BaseDirectory, input);
+            // A new application domain starts the engine from its first state, as a new simtra_cmd process does.
+            AppDomain domain = AppDomain.CreateDomain(dir, null, AppDomain.CurrentDomain.SetupInformation);
+            try
+            {
+                var run = (FreshRun)domain.CreateInstanceAndUnwrap(typeof(FreshRun).Assembly.FullName, typeof(FreshRun).FullName);
+                return run.Run(AppDomain.CurrentDomain.BaseDirectory, input, out log);
+            }
+            finally
+            {
+                AppDomain.Unload(domain);
+            }
+        }
+
+        public class FreshRun : MarshalByRefObject
+        {
+            public bool Run(string basepath, string input, out string log)
+            {
+                TrialDialog.Pass();
+                bool ok = SIMTRAcalculation.runSimulation(basepath, input);
+                log = SIMTRAcalculation.errorlog;
+                return ok;
+            }
         }
 
         [Fact]
         public void Run_from_input_file_writes_its_output()
         {
-            Assert.True(Run(out string output), SIMTRAcalculation.errorlog);
+            Assert.True(Run(out string output, out string log), log);
             Assert.True(File.Exists(Path.Combine(output, "input.sin")));
             Assert.True(File.Exists(Path.Combine(output, "specificInformation.txt")));
             // the zmax wall grid asked for: 10 x 10 cells after 20 particles
@@ -87,8 +107,8 @@ namespace simtracalc.Tests
         [InlineData("energyDistribution constant", "necessery input missing from input file: sputteredEnergy")]
         public void Bad_input_is_refused_with_its_reason(string change, string reason)
         {
-            Assert.False(Run(out _, change));
-            Assert.Contains(reason, SIMTRAcalculation.errorlog);
+            Assert.False(Run(out _, out string log, change));
+            Assert.Contains(reason, log);
         }
 
         [Theory]
@@ -97,14 +117,14 @@ namespace simtracalc.Tests
         [InlineData("-saveDepositionWall")]
         public void Accepted_input_runs(string change)
         {
-            Assert.True(Run(out string output, change), SIMTRAcalculation.errorlog);
+            Assert.True(Run(out string output, out string log, change), log);
             Assert.True(File.Exists(Path.Combine(output, "specificInformation.txt")));
         }
 
         [Fact]
         public void Constant_energy_run_starts_every_particle_at_that_energy()
         {
-            Assert.True(Run(out string output, "energyDistribution constant", "sputteredEnergy 5"), SIMTRAcalculation.errorlog);
+            Assert.True(Run(out string output, out string log, "energyDistribution constant", "sputteredEnergy 5"), log);
             // E, f(E) in 50 log bins: all particles fall in the bin that holds 5 eV
             var filled = File.ReadLines(Path.Combine(output, "initialEnergyDistribution.txt"))
                 .Select(l => l.Split(new[] { ' ', '\t' }, StringSplitOptions.RemoveEmptyEntries))
@@ -116,13 +136,13 @@ namespace simtracalc.Tests
         public void Srim_file_run_finds_its_file()
         {
             string srim = Path.Combine(Path.GetTempPath(), "srim_" + Guid.NewGuid().ToString("N") + ".txt");
-            var rows = new List<string> { "SRIM sputtered atoms (test data)", "-------" };
+            var rows = new List<string> { "Table of sputtered atoms (test data)", "-------" };
             var rnd = new Random(1);
             for (int ion = 1; ion <= 200; ion++)
                 rows.Add(string.Format(System.Globalization.CultureInfo.InvariantCulture, "S{0,5}{1,3}{2,13:F3}{3,14:F3}{4,11:F3}{5,11:F3}{6,11:F4}{7,10:F4}{8,10:F4}",
                     ion, 29, 5 + 20 * rnd.NextDouble(), 0, 0, 0, 0.7 + 0.3 * rnd.NextDouble(), 0.1, 0.1));
             File.WriteAllLines(srim, rows);
-            Assert.True(Run(out _, "energyDistribution srim", "srimType sputtered", "srimFile " + srim, "angularDistribution srim", "-c_i"), SIMTRAcalculation.errorlog);
+            Assert.True(Run(out _, out string log, "energyDistribution srim", "srimType sputtered", "srimFile " + srim, "angularDistribution srim", "-c_i"), log);
         }
 
         [Fact]
@@ -130,15 +150,15 @@ namespace simtracalc.Tests
         {
             string start = Path.Combine(Path.GetTempPath(), "start_" + Guid.NewGuid().ToString("N") + ".txt");
             File.WriteAllLines(start, new[] { "x\ty\tz\tE\tnx\tny\tnz", "0\t0\t0.2\t10\t0\t0\t1", "0.01\t0\t0.2\t5\t0.6\t0\t0.8" });
-            Assert.True(Run(out string output, "sourceType fromFile", "fileInitial " + start, "repetition 3",
-                "-numberOfParticles", "-energyDistribution", "-maxIonEnergy", "-angularDistribution", "-c_i", "-magnetronObject", "-position", "-orientation", "-shape", "-0", "-}"), SIMTRAcalculation.errorlog);
+            Assert.True(Run(out string output, out string log, "sourceType fromFile", "fileInitial " + start, "repetition 3",
+                "-numberOfParticles", "-energyDistribution", "-maxIonEnergy", "-angularDistribution", "-c_i", "-magnetronObject", "-position", "-orientation", "-shape", "-0", "-}"), log);
             Assert.True(File.Exists(Path.Combine(output, "depositionChamber", "zmax", "N.txt")));
         }
 
         [Fact]
         public void Planar_monitor_run_saves_its_wall()
         {
-            Assert.True(Run(out string output, "shapeChamber planarmonitor|400 400 400 10 1", "chamberWallsGrid 10 10 10", "saveDepositionWall 1"), SIMTRAcalculation.errorlog);
+            Assert.True(Run(out string output, out string log, "shapeChamber planarmonitor|400 400 400 10 1", "chamberWallsGrid 10 10 10", "saveDepositionWall 1"), log);
             Assert.True(File.Exists(Path.Combine(output, "specificInformation.txt")));
         }
     }
