@@ -1545,7 +1545,15 @@ namespace simtra_gui
             [MethodImpl(MethodImplOptions.Synchronized)]
             set
             {
+                var eventHandler = new EventHandler(ToolStripButtonCancelSim_Click);
+
+                if (_TerminateCurrentToolStripMenuItem != null)
+                    _TerminateCurrentToolStripMenuItem.Click -= eventHandler;
+
                 _TerminateCurrentToolStripMenuItem = value;
+
+                if (_TerminateCurrentToolStripMenuItem != null)
+                    _TerminateCurrentToolStripMenuItem.Click += eventHandler;
             }
         }
         private ToolStripMenuItem _TerminateCurrentToolStripMenuItem;
@@ -1730,10 +1738,10 @@ namespace simtra_gui
             // The startup folder is tried first on every launch, so a folder picked in an earlier
             // session is not reused.
             My.MySettings.Default.codefolder = Application.StartupPath;
-            if (!Directory.Exists(Path.Combine(My.MySettings.Default.codefolder, "ScatteringAngleTables")))
+            if (!Directory.Exists(Path.Combine(My.MySettings.Default.codefolder, "scatteringAngleTables")))
             {
                 FolderBrowserDialog browseDialog = new FolderBrowserDialog();
-                browseDialog.Description = "Browse to the SIMTRA folder containing the folder ScatteringAngleTables";
+                browseDialog.Description = "Browse to the SIMTRA folder containing the folder scatteringAngleTables";
                 browseDialog.ShowNewFolderButton = false;
                 browseDialog.RootFolder = Environment.SpecialFolder.MyComputer;
                 if (browseDialog.ShowDialog() == DialogResult.OK)
@@ -1751,7 +1759,7 @@ namespace simtra_gui
 
                 // Keeps asking until the chosen folder contains ScatteringAngleTables, or until
                 // the user cancels.
-                while (!Directory.Exists(Path.Combine(My.MySettings.Default.codefolder, "ScatteringAngleTables")))
+                while (!Directory.Exists(Path.Combine(My.MySettings.Default.codefolder, "scatteringAngleTables")))
                 {
                     FolderBrowserDialog retryDialog = new FolderBrowserDialog();
                     retryDialog.Description = "Selected folder does not contain the necessary files. Browse to the folder labelled SIMTRA with the correct files";

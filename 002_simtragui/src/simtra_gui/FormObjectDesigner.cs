@@ -258,35 +258,7 @@ namespace simtra_gui
 
         private void OpenToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            string filename = string.Empty;
-            switch (objectType.ToLower())
-            {
-                case var @case when String.Compare(@case, "dummy", true) == 0:
-                    {
-                        if (UtilityMod.BrowseToOpenSimtraFile(ref filename, "dummy"))
-                        {
-                            // This path sends import errors to UtilityMod.log and does not show
-                            // them. It also does not call InitializeEditDummy, so the imported
-                            // object is not copied into x, y, z or surfaces here. OpenObjectFile
-                            // does both.
-                            dummyObject = UtilityMod.ImportDummyObject(filename, ref UtilityMod.log);
-                        }
-
-                        break;
-                    }
-
-                case var case1 when String.Compare(case1, "active", true) == 0:
-                    {
-                        if (UtilityMod.BrowseToOpenSimtraFile(ref filename, "mag"))
-                        {
-                            magnetron = UtilityMod.ImportMagnetron(filename, ref UtilityMod.log);
-                        }
-
-                        break;
-                    }
-            }
-
-            frmObjectGeometry.updateLBoxSurfaces();
+            OpenObjectFile();
         }
 
         private void SaveToolStripMenuItem_Click(object sender, EventArgs e)
@@ -691,6 +663,7 @@ namespace simtra_gui
             phi = magnetron.Phi;
             theta = magnetron.Theta;
             psi = magnetron.Psi;
+            listOfObjectMovements = magnetron.ListOfMovements;
 
 
             // Surface objects
@@ -821,6 +794,10 @@ namespace simtra_gui
 
             // General object params: X, Y, Z, Psi, Theta, Phi, surfaces, List of movements
             simtradraw.Magnetron magnetron = new simtradraw.Magnetron(frmObjectGeometry.TBoxObjectName.Text, x, y, z, phi, theta, psi, surfaces);
+            foreach (simtradraw.Movement mov in listOfObjectMovements)
+            {
+                magnetron.AddMovement(mov);
+            }
             // This resets inputOK, which SaveObjectFile has already set to true. Every failed
             // check below only sets it to false, so one bad field is enough to make the method
             // return null.

@@ -344,6 +344,7 @@ namespace simtra_gui
 			bool saveAllSurf = false;
 			bool saveDepositionWall = false;
 			bool saveIndividualData = false;
+			int seed = 0;
 			string[] fields = Strings.Split(string.Empty, " ");
 
 			bool endOfData = false;
@@ -387,11 +388,11 @@ namespace simtra_gui
 				}
 				else if (Operators.CompareString(field0, "gaselement", true) == 0)
 				{
-					// The element table is searched from index 1 and the first symbol matching
+					// The element table is searched from index 0 and the first symbol matching
 					// case-insensitively wins. An unknown symbol leaves a default element.
 					simtracalc.PTable pTable = new simtracalc.PTable();
 					int length = pTable.Nel;
-					for (int i = 1; i <= length ; i++)
+					for (int i = 0; i < length ; i++)
 					{
 						if (Operators.CompareString(pTable.EData[i].symbol, fields[1], true) == 0)
 						{
@@ -402,7 +403,7 @@ namespace simtra_gui
 				}
 				else if (Operators.CompareString(field0, "seed", true) == 0)
 				{
-					Conversions.ToInteger(fields[1]);
+					seed = Conversions.ToInteger(fields[1]);
 				}
 				else if (Operators.CompareString(field0, "chamberwallsgrid", true) == 0)
 				{
@@ -462,6 +463,7 @@ namespace simtra_gui
 			temp.saveAllSurf = saveAllSurf;
 			temp.saveTrajectories = trajectories;
 			temp.saveIndividualData = saveIndividualData;
+			temp.seed = seed;
 			return temp;
 
 		}
@@ -515,7 +517,7 @@ namespace simtra_gui
 					{
 						simtracalc.PTable pTable = new simtracalc.PTable();
 						int length = pTable.Nel;
-						for (int i = 1; i <= length ; i++)
+						for (int i = 0; i < length ; i++)
 						{
 							if (Operators.CompareString(pTable.EData[i].symbol, fields[1], true) == 0)
 							{
@@ -744,7 +746,7 @@ namespace simtra_gui
 				}
 				else if (Operators.CompareString(magnetron.sourceType.ToLower(), "cylindricaltarget", true) == 0)
 				{
-					magnetron.racetrackType = "rotatabletarget";
+					magnetron.racetrackType = "rotatable";
 				}
 				else
 				{

@@ -12,6 +12,18 @@ namespace simtra_gui.My
 				return defaultInstance;
 			}
 		}
+		
+		[global::System.Configuration.UserScopedSettingAttribute()]
+		[global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
+		[global::System.Configuration.DefaultSettingValueAttribute("")]
+		public string codefolder {
+			get {
+				return ((string)(this["codefolder"]));
+			}
+			set {
+				this["codefolder"] = value;
+			}
+		}
 	}
 }
 
