@@ -1273,6 +1273,7 @@ namespace simtra_gui
 				if ((selectedObject.getSurfaces.Count == 0))
 				{
 					DeleteSelectedObject();
+					return;
 				}
 
 				frmConfig.UpdateObjectList();
