@@ -80,7 +80,11 @@ namespace simtra_gui
             UpdateObjectList();
 
             TreeView1.BeginUpdate();
+            // Clearing moves the selection from node to node, which would select objects of the
+            // former list; the selection is cleared below anyway.
+            TreeView1.AfterSelect -= TreeView1_AfterSelect;
             TreeView1.Nodes.Clear();
+            TreeView1.AfterSelect += TreeView1_AfterSelect;
             foreach (SimtraObject obj in UtilityMod.listOfAllSimtraObjects)
             {
                 TreeNode node = TreeView1.Nodes.Add(obj.Name);
