@@ -29,9 +29,8 @@ namespace simtra_gui
             Load += FormMain2_Load;
             Shown += new EventHandler(FormMain2_shown);
             FormClosing += new FormClosingEventHandler(FormMain2_FormClosing);
-            // The recent-files list path is fixed here from the codefolder value at construction
-            // time. The Shown handler later rewrites codefolder, but this path does not follow
-            // that change.
+            // The recent-files list path follows the code folder once the Shown handler has fixed
+            // it.
             xmlfilepath = System.IO.Path.Combine(My.MySettings.Default.codefolder, "_recentfiles.xml");
 
             stopwatch1 = new Stopwatch();
@@ -1781,6 +1780,7 @@ namespace simtra_gui
             // basepath is set only after codefolder has been checked. The simulation worker passes
             // basepath to runSimulation.
             UtilityMod.basepath = My.MySettings.Default.codefolder;
+            xmlfilepath = Path.Combine(My.MySettings.Default.codefolder, "_recentfiles.xml");
 
             Dictionary<string, string> arguments = SIMTRAcalculation.ParseCmdLineArgs(Environment.GetCommandLineArgs());
             foreach (KeyValuePair<string, string> argument in arguments)
