@@ -768,6 +768,9 @@ namespace simtra_gui
 		// edits if required that value for the shape of the discharge chamber.
 		private void ButtonChamberType_Click(System.Object sender, System.EventArgs e)
 		{
+			// editVacuumChamber puts the edited chamber in the place of the selected object, so the
+			// chamber is selected first, as the source buttons select the magnetron.
+			UtilityMod.frmConfig.LBoxObjects.SelectedIndex = UtilityMod.listOfAllSimtraObjects.IndexOf(UtilityMod.vacuumChamber);
 			UtilityMod.editVacuumChamber();
 		}
 
