@@ -2079,7 +2079,16 @@ namespace simtra_gui
 
         private void ManualsomeDayMaybeToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Process.Start("http://manual.example/File/simtra_manual.pdf");
+            // Without a program for web links (no browser) Process.Start throws, which would end
+            // the program; the address is shown instead.
+            try
+            {
+                Process.Start("http://manual.example/File/simtra_manual.pdf");
+            }
+            catch (Win32Exception)
+            {
+                Interaction.MsgBox("The manual is at http://manual.example/File/simtra_manual.pdf", MsgBoxStyle.OkOnly, "Manual");
+            }
         }
 
         private void ToolStripButtonNewFile_Click(object sender, EventArgs e)
