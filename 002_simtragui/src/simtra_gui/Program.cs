@@ -21,7 +21,10 @@ namespace simtra_gui
 
             FormMain2 main = My.MyProject.Forms.FormMain2;
             main.Load += (sender, e) => splash.Close();
-            Application.Run(main);
+            // OpenTK's input thread, which the setup view's mouse handling starts, ends only when
+            // the toolkit is disposed; otherwise the process outlives its closed windows.
+            using (OpenTK.Toolkit.Init())
+                Application.Run(main);
         }
     }
 }
