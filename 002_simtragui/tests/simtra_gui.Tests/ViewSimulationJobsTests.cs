@@ -19,9 +19,15 @@ namespace simtra_gui.Tests
     /// among them) with Yes, else OK, the folder browser with OK, the About box by closing it.
     /// </summary>
     [Collection("UtilityMod")]
-    public class ViewSimulationJobsTests
+    public class ViewSimulationJobsTests : IDisposable
     {
         static readonly List<string> answered = new List<string>();
+        // Dialogs are answered only while a test of this class runs, not during other classes' tests.
+        static volatile bool answering;
+
+        public ViewSimulationJobsTests() { answering = true; }
+
+        public void Dispose() { answering = false; }
 
         static ViewSimulationJobsTests()
         {
@@ -35,7 +41,7 @@ namespace simtra_gui.Tests
                     try
                     {
                         foreach (Form f in Application.OpenForms)
-                            if (f.Modal && f.Visible)
+                            if (answering && f.Modal && f.Visible)
                                 f.BeginInvoke((Action)(() => Answer(f)));
                     }
                     catch (InvalidOperationException) { } // the collection changed while a dialog closed
