@@ -203,12 +203,16 @@ namespace simtradraw
         #region metodes
 
         /// <summary>
-        /// Copies field by field; targetEl, coeff and the surface list are shared with the copy, so
-        /// changes to them show in both objects.
+        /// Copies field by field; targetEl, coeff, the surface list and the movements are shared
+        /// with the copy, so changes to them show in both objects.
         /// </summary>
         public Magnetron clone()
         {
             Magnetron mag = new Magnetron(Name, X, Y, Z, Phi, Theta, Psi, getSurfaces);
+            foreach (Movement m in ListOfMovements)
+            {
+                mag.AddMovement(m);
+            }
 
             // Us is still 0 on the fresh copy here, so this setter seeds it, and then the later Us
             // line overwrites that with this object's value.
