@@ -817,6 +817,7 @@ namespace simtra_gui
             // str2num output is rounded rather than cast, so an entry of 2.6 becomes 3, and
             // Math.Round turns 2.5 into 2.
             magnetron.Nsim = (int)Math.Round(UtilityMod.str2num(frm2.TBoxNsim.Text));
+            magnetron.NautoSave = (int)Math.Round(UtilityMod.str2num(frm2.TBoxAutosave.Text));
 
             // NUDSputterSurf counts surfaces from 1. A value of 0 is rejected, and so is any value
             // above surfaces.Count. With 3 surfaces, only 1, 2 or 3 are accepted.
