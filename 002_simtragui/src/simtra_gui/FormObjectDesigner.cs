@@ -269,7 +269,8 @@ namespace simtra_gui
 
         private void SaveAsToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            // Just calls the save-routine
+            // Without a file name the save-routine asks for one
+            currentObjectFilename = string.Empty;
             SaveObjectFile();
         }
 
@@ -401,6 +402,7 @@ namespace simtra_gui
 
         private void ToolStripSaveAsButton_Click(object sender, EventArgs e)
         {
+            currentObjectFilename = string.Empty;
             SaveObjectFile();
         }
 
