@@ -842,10 +842,10 @@ namespace simtra_gui
             magnetron.sourceType = frm2.LabelSourceType.Text;
             // The racetrack file must be non-empty and must exist when the save happens. It is
             // then stored through RelativePath, so the saved value depends on the path base that
-            // RelativePath uses.
+            // RelativePath uses; a path stored so (an edited magnetron's) is found from basepath.
             if (string.Compare(frm2.TBoxRacetrackFile.Text, string.Empty, true) != 0)
             {
-                if (System.IO.File.Exists(frm2.TBoxRacetrackFile.Text))
+                if (System.IO.File.Exists(System.IO.Path.Combine(UtilityMod.basepath, frm2.TBoxRacetrackFile.Text)))
                 {
                     magnetron.fileRacetrack = UtilityMod.RelativePath(frm2.TBoxRacetrackFile.Text);
                 }
@@ -902,7 +902,7 @@ namespace simtra_gui
             {
                 if (string.Compare(frm2.TBoxSRIMfile.Text, string.Empty, true) != 0)
                 {
-                    if (System.IO.File.Exists(frm2.TBoxSRIMfile.Text))
+                    if (System.IO.File.Exists(System.IO.Path.Combine(UtilityMod.basepath, frm2.TBoxSRIMfile.Text)))
                     {
                         magnetron.srimFile = UtilityMod.RelativePath(frm2.TBoxSRIMfile.Text);
                     }
