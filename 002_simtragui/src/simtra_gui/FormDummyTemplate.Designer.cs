@@ -495,7 +495,7 @@ namespace simtra_gui
 			origin = new OpenTK.Vector3d(0d, 0d, L / 2d - h_2);
 			pointA = new OpenTK.Vector3d(0d, 0d, L / 2d - h_1);
 			pointB = new OpenTK.Vector3d(rho_2, 0d, L / 2d - h_2);
-			surface = new simtradraw.Cylinder(origin, pointA, pointB, 180d, "small cylinder");
+			surface = new simtradraw.Cylinder(origin, pointA, pointB, 180d, "smallCylinder");
 			list.Add(surface);
 			origin = new OpenTK.Vector3d(0d, 0d, L / 2d - h_2);
 			pointA = new OpenTK.Vector3d(rho_2, 0d, L / 2d - h_2);
