@@ -1244,8 +1244,8 @@ namespace simtra_gui
 
 		/// <summary>
 		/// Movements are unlinked first so they keep no reference to the removed object. The tree
-		/// node is removed at the same index as the list entry, so both must stay in the same
-		/// order.
+		/// is rebuilt and the selection cleared, so the removed object is no longer the selection
+		/// (the tree does not move it to another node when its node goes).
 		/// </summary>
 		public static void DeleteSelectedObject()
 		{
@@ -1256,8 +1256,7 @@ namespace simtra_gui
 
 			listOfAllSimtraObjects.RemoveAt(selectedObjectIndex);
 			selectedObjectSurfaces = null;
-			frmConfig.UpdateObjectList();
-			frmConfig.TreeView1.Nodes[selectedObjectIndex].Remove();
+			frmConfig.UpdateForm();
 			frmOverview.UpdateForm();
 		}
 
