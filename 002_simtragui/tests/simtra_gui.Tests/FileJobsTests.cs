@@ -69,7 +69,7 @@ namespace simtra_gui.Tests
                                     // leaves the next dialog of that title alone.
                                     if (answerer.Stop || !f.Visible)
                                         return;
-                                    List<Control> controls = All(f).ToList();
+                                    List<Control> controls = Gui.All(f).ToList();
                                     if (file != null)
                                         controls.OfType<ComboBox>().First(c => c.DropDownStyle == ComboBoxStyle.DropDown).Text = file;
                                     controls.OfType<Button>().First(b => b.Text == button).PerformClick();
@@ -83,16 +83,6 @@ namespace simtra_gui.Tests
             return answerer;
         }
 
-        private static IEnumerable<Control> All(Control c)
-        {
-            return c.Controls.Cast<Control>().SelectMany(k => new[] { k }.Concat(All(k)));
-        }
-
-        private static simtracalc.Elementfields Element(string symbol)
-        {
-            return new simtracalc.PTable().EData.First(e => e.symbol == symbol);
-        }
-
         /// <summary>
         /// File > New, then a chamber (seed 1234, deposition on the walls), a planar magnetron, a
         /// dummy plate and a rotation of the plate, added as the forms add them.
@@ -102,35 +92,18 @@ namespace simtra_gui.Tests
             using (Answer("Load new file", "Yes"))
                 Main.NewToolStripMenuItem.PerformClick();
 
-            VacuumChamber chamber = My.MyProject.Forms.FormVacuumChamber.createVacuumChamber(new double[] { 0.4, 0.4, 0.4 }, 300, 0.5, Element("Ar"));
+            VacuumChamber chamber = Gui.Chamber();
             chamber.seed = 1234;
-            chamber.saveDepositionWall = true;
-            chamber.grid = new int[] { 10, 10, 10 };
             Main.AddSimtraObject(chamber);
 
             string racetrack = Path.Combine(dir, "racetrack.txt");
             File.WriteAllText(racetrack, "0 1\n");
             Vector3d centre = new Vector3d(0, 0, 0);
-            Magnetron magnetron = new Magnetron("magnetron", 0, 0, 0.05, 0, 0, 0, new List<Surface>
+            Magnetron magnetron = Gui.PlanarMagnetron("magnetron", new List<Surface>
             {
                 new Circle(centre, new Vector3d(0.025, 0, 0), new Vector3d(0, 0.025, 0), 0.025, 180, "target"),
                 new Cylinder(centre, new Vector3d(0, 0, -0.01), new Vector3d(0.025, 0, 0), 180, "mantle"),
-            });
-            magnetron.targetEl = Element("Cu");
-            magnetron.potential = "screenedCoulomb";
-            magnetron.screeningFunc = "ZBL";
-            magnetron.gasMotion = true;
-            magnetron.diffusion = true;
-            magnetron.sourceType = "planarTarget";
-            magnetron.Nsim = 100;
-            magnetron.energyDist = "thompson";
-            magnetron.maxIonEnergy = 400;
-            magnetron.Us = 3.49;
-            magnetron.angularDist = "user";
-            magnetron.coeff = new double[] { 0, 1, 0, 0, 0, 0 };
-            magnetron.sputterSurf = 1;
-            magnetron.fileRacetrack = racetrack;
-            magnetron.racetrackType = "axialsymmetric";
+            }, racetrack, 100);
             Main.AddSimtraObject(magnetron);
 
             SimtraObject plate = new SimtraObject("plate", 0, 0, 0.3, 0, 0, 0, new List<Surface> { new simtradraw.Rectangle(0, 0, 0, 0, 0, 0, 0.1, 0.1, "front") });

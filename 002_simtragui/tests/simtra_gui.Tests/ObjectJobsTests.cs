@@ -117,15 +117,7 @@ namespace simtra_gui.Tests
 
         private static T Find<T>(Control root, Func<T, bool> match) where T : Control
         {
-            foreach (Control c in root.Controls)
-            {
-                if (c is T t && match(t))
-                    return t;
-                T found = Find(c, match);
-                if (found != null)
-                    return found;
-            }
-            return null;
+            return Gui.All(root).OfType<T>().FirstOrDefault(match);
         }
 
         private static Action<Form> Element(int z) => f => Find<Button>(f, b => (string)b.Tag == z.ToString()).PerformClick();
@@ -136,12 +128,6 @@ namespace simtra_gui.Tests
             f.Controls.OfType<ComboBox>().First(c => c.GetType() == typeof(ComboBox) && c.DropDownStyle == ComboBoxStyle.DropDown).Text = path;
             Find<Button>(f, b => b.Text == "Open" || b.Text == "Save").PerformClick();
         };
-
-        /// <summary> Raises Leave as moving the focus out of the box does. </summary>
-        private static void Leave(Control box)
-        {
-            typeof(Control).GetMethod("OnLeave", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(box, new object[] { EventArgs.Empty });
-        }
 
         /// <summary> The number of pixels the 3D preview paints (not background). </summary>
         private static int Drawn(FormGLObject preview)
@@ -307,12 +293,12 @@ namespace simtra_gui.Tests
             // The rectangle: moved, turned, resized and renamed; then the sphere deleted.
             geometry.ListBoxSurfaces.SelectedIndex = 0;
             geometry.TBoxPosX.Text = "0.1";
-            Leave(geometry.TBoxPosX);
+            Gui.Leave(geometry.TBoxPosX);
             geometry.NUDtheta.Value = 90;
             geometry.TBoxOuterP1.Text = "0.2";
-            Leave(geometry.TBoxOuterP1);
+            Gui.Leave(geometry.TBoxOuterP1);
             geometry.TBoxSurfName.Text = "plate";
-            Leave(geometry.TBoxSurfName);
+            Gui.Leave(geometry.TBoxSurfName);
             geometry.ListBoxSurfaces.SelectedIndex = 4;
             geometry.ButtonDelSurf.PerformClick();
             geometry.TBoxObjectName.Text = "holder";

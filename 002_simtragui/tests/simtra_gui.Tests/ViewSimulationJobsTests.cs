@@ -55,14 +55,12 @@ namespace simtra_gui.Tests
         {
             if (f.IsDisposed || !f.Visible) return;
             FormAbout about = f as FormAbout;
-            List<Button> buttons = Buttons(f).ToList();
+            List<Button> buttons = Gui.All(f).OfType<Button>().ToList();
             Button button = new[] { "Yes", "OK", "Save changes" }.Select(t => buttons.FirstOrDefault(b => b.Text == t)).FirstOrDefault(b => b != null);
             lock (answered) answered.Add(about != null ? about.Version.Text + " " + about.Copyright.Text : f.Text);
             if (about != null) about.Close();
             else button?.PerformClick();
         }
-
-        static IEnumerable<Button> Buttons(Control c) => c.Controls.Cast<Control>().SelectMany(Buttons).Concat(c.Controls.OfType<Button>());
 
         static FormMain2 Main => My.MyProject.Forms.FormMain2;
 
@@ -80,7 +78,7 @@ namespace simtra_gui.Tests
         static void Type(TextBox box, string text)
         {
             box.Text = text;
-            typeof(Control).GetMethod("OnLeave", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(box, new object[] { EventArgs.Empty });
+            Gui.Leave(box);
         }
 
         /// <summary>A key pressed on a control: KeyDown, then KeyPress for a character key.</summary>
@@ -90,8 +88,6 @@ namespace simtra_gui.Tests
             if (key == Keys.Space)
                 typeof(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(control, new object[] { new System.Windows.Forms.KeyPressEventArgs(' ') });
         }
-
-        static simtracalc.Elementfields Element(string symbol) => new simtracalc.PTable().EData.First(el => el.symbol == symbol);
 
         /// <summary>
         /// A new document as the object menus leave it: a 40 cm cuboid chamber (0.5 Pa Ar) and a
@@ -112,24 +108,8 @@ namespace simtra_gui.Tests
             Main.TboxOutputFolder.Text = string.Empty;
             UtilityMod.listOfMovements.Clear();
             UtilityMod.listOfAllSimtraObjects.Clear();
-            VacuumChamber chamber = My.MyProject.Forms.FormVacuumChamber.createVacuumChamber(new double[] { 0.4, 0.4, 0.4 }, 300, 0.5, Element("Ar"));
-            chamber.saveDepositionWall = true;
-            chamber.grid = new[] { 10, 10, 10 };
-            Magnetron magnetron = new Magnetron("source", 0, 0, 0.05, 0, 0, 0, new List<Surface> { new Circle(0, 0, 0, 0, 0, 0, 0.03, 180, "target") });
-            magnetron.targetEl = Element("Cu");
-            magnetron.potential = "screenedCoulomb";
-            magnetron.screeningFunc = "ZBL";
-            magnetron.gasMotion = true;
-            magnetron.diffusion = true;
-            magnetron.sourceType = "planarTarget";
-            magnetron.Nsim = particles;
-            magnetron.energyDist = "Thompson";
-            magnetron.maxIonEnergy = 400;
-            magnetron.angularDist = "User";
-            magnetron.coeff = new double[] { 0, 1, 0, 0, 0, 0 };
-            magnetron.sputterSurf = 1;
-            magnetron.fileRacetrack = racetrack;
-            magnetron.racetrackType = "axialsymmetric";
+            VacuumChamber chamber = Gui.Chamber();
+            Magnetron magnetron = Gui.PlanarMagnetron("source", new List<Surface> { new Circle(0, 0, 0, 0, 0, 0, 0.03, 180, "target") }, racetrack, particles);
             UtilityMod.listOfAllSimtraObjects.AddRange(new SimtraObject[] { chamber, magnetron });
             UtilityMod.currentSimtraFilename = Path.Combine(dir, "run.sin");
             UtilityMod.frmConfig.Show();
