@@ -460,9 +460,9 @@ namespace simtracalc
             ModuleTrans.n_y = richting_u[1];
             ModuleTrans.n_z = richting_u[2];
 
-            // The launch cell is given sin and cos of the angle plus z, not the surface s,t
-            // coordinates.
-            ModuleTrans.launchCell = magnetron.vlakkenlijst[surfaceSputters - 1].CalcLaunchCell(Math.Sin(t), Math.Cos(t), z);
+            // The launch cell is given cos and sin of the angle plus z, not the surface s,t
+            // coordinates, so its Atan2 gives the angle t back.
+            ModuleTrans.launchCell = magnetron.vlakkenlijst[surfaceSputters - 1].CalcLaunchCell(Math.Cos(t), Math.Sin(t), z);
 
         }
 

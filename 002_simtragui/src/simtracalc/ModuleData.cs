@@ -116,8 +116,8 @@ namespace simtracalc
         internal static int index_substraat;
         internal static int M_substraat;
         /// <summary>
-        /// Accumulates the residence time per cell. After the save it holds the time per simulated
-        /// particle, and the vsdrift and Eave arrays hold time-weighted averages.
+        /// Accumulates the residence time per cell, and the vsdrift and Eave arrays their
+        /// time-weighted sums. The save writes the time per simulated particle and the averages.
         /// </summary>
         internal static double[, ,] dichtheidSputter;
         internal static double[, ,] vsdrift_x;
@@ -197,7 +197,9 @@ namespace simtracalc
                     Hcham[0] = new double[Ncham_x - 1 + 1, Ncham_y - 1 + 1, 7 - 1 + 1];
                     Hrho = new double[Ncham_rho - 1 + 1 , 7 - 1 + 1];
                     chamberWallNames = new string[1] { "monitor" };
-                    chamberWallIndividualData.Add(new List<double[]>());
+                    // one list per face (1 to 8); only the monitor (face 1) is written
+                    for (int i = 0; i <= 7; i++)
+                        chamberWallIndividualData.Add(new List<double[]>());
                     break;
             }
 
@@ -365,18 +367,19 @@ namespace simtracalc
 
                         // make averaged deposition data
 
-                        for (int i_chamber = 0, loopTo1 = Information.UBound(Hcham[i], 1); i_chamber <= loopTo1; i_chamber++)
+                        double[,,] Hgem = (double[,,])Hcham[i].Clone();
+                        for (int i_chamber = 0, loopTo1 = Information.UBound(Hgem, 1); i_chamber <= loopTo1; i_chamber++)
                         {
-                            for (int j_chamber = 0, loopTo2 = Information.UBound(Hcham[i], 2); j_chamber <= loopTo2; j_chamber++)
+                            for (int j_chamber = 0, loopTo2 = Information.UBound(Hgem, 2); j_chamber <= loopTo2; j_chamber++)
                             {
-                                // Channels 1 to 6 are turned from totals into per-particle
-                                // averages in place, while channel 0 keeps the count. Empty cells
-                                // keep their zeros. After this step the arrays hold averages, so
-                                // the depositiongraph files later read the count from channel 0.
-                                if (Hcham[i][i_chamber, j_chamber, 0] != 0d)
+                                // Channels 1 to 6 of a copy are turned from totals into
+                                // per-particle averages, while channel 0 keeps the count. Empty
+                                // cells keep their zeros. Hcham itself keeps the totals, so a
+                                // later batch adds to them and the next save averages again.
+                                if (Hgem[i_chamber, j_chamber, 0] != 0d)
                                 {
                                     for (int k_chamber = 1; k_chamber <= 6; k_chamber++)
-                                        Hcham[i][i_chamber, j_chamber, k_chamber] = Hcham[i][i_chamber, j_chamber, k_chamber] / Hcham[i][i_chamber, j_chamber, 0];
+                                        Hgem[i_chamber, j_chamber, k_chamber] = Hgem[i_chamber, j_chamber, k_chamber] / Hgem[i_chamber, j_chamber, 0];
                                 }
                             }
                         }
@@ -404,8 +407,8 @@ namespace simtracalc
                             string bestand = System.IO.Path.Combine(chamberWallDir, string.Format("{0}.txt", columns[j_chamber]));
                             using (var bestandstream = MyProject.Computer.FileSystem.OpenTextFileWriter(bestand, false, utf8nobom))
                             {
-                                int col_aantal = Information.UBound(Hcham[i], 1) + 1;
-                                int row_aantal = Information.UBound(Hcham[i], 2) + 1;
+                                int col_aantal = Information.UBound(Hgem, 1) + 1;
+                                int row_aantal = Information.UBound(Hgem, 2) + 1;
                                 // File header line: first-index size, second-index size, number of
                                 // simulated particles so far (deeltjeNr + 1, since the number is
                                 // zero-based) and a description of the quantity.
@@ -418,8 +421,8 @@ namespace simtracalc
                                 {
                                     int numCols1 = row_aantal - 2;
                                     for (int icol = 0; icol <= numCols1; icol++)
-                                        bestandstream.Write(Conversions.ToString(Hcham[i][irow, icol, j_chamber]) + "\t");
-                                    bestandstream.Write(Hcham[i][irow, row_aantal - 1, j_chamber]);
+                                        bestandstream.Write(Conversions.ToString(Hgem[irow, icol, j_chamber]) + "\t");
+                                    bestandstream.Write(Hgem[irow, row_aantal - 1, j_chamber]);
                                     bestandstream.Write("\r\n");
                                 }
                             }
@@ -442,15 +445,16 @@ namespace simtracalc
                         if (!MyProject.Computer.FileSystem.DirectoryExists(magSurfaceDir))
                             MyProject.Computer.FileSystem.CreateDirectory(magSurfaceDir);
 
-                        // make averaged deposition data
-                        for (int i_mag = 0, loopTo2 = Information.UBound(Hmag[magIndex], 1); i_mag <= loopTo2; i_mag++)
+                        // make averaged deposition data, in a copy as for the chamber walls
+                        double[,,] Hgem = (double[,,])Hmag[magIndex].Clone();
+                        for (int i_mag = 0, loopTo2 = Information.UBound(Hgem, 1); i_mag <= loopTo2; i_mag++)
                         {
-                            for (int j_mag = 0, loopTo3 = Information.UBound(Hmag[magIndex], 2); j_mag <= loopTo3; j_mag++)
+                            for (int j_mag = 0, loopTo3 = Information.UBound(Hgem, 2); j_mag <= loopTo3; j_mag++)
                             {
-                                if (Hmag[magIndex][i_mag, j_mag, 0] != 0d)
+                                if (Hgem[i_mag, j_mag, 0] != 0d)
                                 {
                                     for (int k_mag = 1; k_mag <= 6; k_mag++)
-                                        Hmag[magIndex][i_mag, j_mag, k_mag] = Hmag[magIndex][i_mag, j_mag, k_mag] / Hmag[magIndex][i_mag, j_mag, 0];
+                                        Hgem[i_mag, j_mag, k_mag] = Hgem[i_mag, j_mag, k_mag] / Hgem[i_mag, j_mag, 0];
                                 }
                             }
                         }
@@ -460,16 +464,16 @@ namespace simtracalc
                             string bestand = System.IO.Path.Combine(magSurfaceDir, string.Format("{0}.txt", columns[j_mag]));
                             using (var bestandstream = MyProject.Computer.FileSystem.OpenTextFileWriter(bestand, false, utf8nobom))
                             {
-                                int col_aantal = Information.UBound(Hmag[magIndex], 1) + 1;
-                                int row_aantal = Information.UBound(Hmag[magIndex], 2) + 1;
+                                int col_aantal = Information.UBound(Hgem, 1) + 1;
+                                int row_aantal = Information.UBound(Hgem, 2) + 1;
                                 bestandstream.WriteLine(Conversions.ToString(col_aantal) + "\t" + Conversions.ToString(row_aantal) + "\t" + Conversions.ToString(deeltjeNr + 1) + "\t" + toplineData[j_mag]);
                                 int numRows = col_aantal - 1;
                                 for (int irow = 0; irow <= numRows; irow++)
                                 {
                                     int numCols = row_aantal - 2;
                                     for (int icol = 0; icol <= numCols; icol++)
-                                        bestandstream.Write(Conversions.ToString(Hmag[magIndex][irow, icol, j_mag]) + "\t");
-                                    bestandstream.Write(Hmag[magIndex][irow, row_aantal - 1, j_mag]);
+                                        bestandstream.Write(Conversions.ToString(Hgem[irow, icol, j_mag]) + "\t");
+                                    bestandstream.Write(Hgem[irow, row_aantal - 1, j_mag]);
                                     bestandstream.Write("\r\n");
                                 }
                             }
@@ -503,13 +507,14 @@ namespace simtracalc
 
             if (depAlles)
             {
-                // Trims the unused preallocated slots so only filled rows are written. The index
-                // is then reset so the next batch starts from slot 0 and, with append on, is added
-                // after the rows already written.
+                // Only the filled rows are written, from a trimmed copy, so depositie keeps room
+                // for every particle. The index is then reset so the next batch starts from slot 0
+                // and, with append on, is added after the rows already written.
                 M_Dep = indexDep - 1;
-                Array.Resize(ref depositie, M_Dep + 1);
+                double[][] depositieBatch = depositie;
+                Array.Resize(ref depositieBatch, M_Dep + 1);
                 path = System.IO.Path.Combine(SIMTRAcalculation.outputpad, "deposition.txt");
-                wegschrijvenArray(depositie, path, delimiter, "particleNr\tobject\tplane\tx(m)\ty(m)\tz(m)\tE(eV)\tKsi\t# coll\tpath(m)\ttotal scat angle (rad)\tflight time(s)", append);
+                wegschrijvenArray(depositieBatch, path, delimiter, "particleNr\tobject\tplane\tx(m)\ty(m)\tz(m)\tE(eV)\tKsi\t# coll\tpath(m)\ttotal scat angle (rad)\tflight time(s)", append);
                 indexDep = 0;
             }
 
@@ -520,6 +525,11 @@ namespace simtracalc
                 string densitySputterdir = System.IO.Path.Combine(SIMTRAcalculation.outputpad, "densityData");
                 if (!MyProject.Computer.FileSystem.DirectoryExists(densitySputterdir))
                     MyProject.Computer.FileSystem.CreateDirectory(densitySputterdir);
+                // The averages are made in copies, so the totals go on adding up over later
+                // batches.
+                double[,,] dichtheid = (double[,,])dichtheidSputter.Clone();
+                double[,,] vx = (double[,,])vsdrift_x.Clone(), vy = (double[,,])vsdrift_y.Clone(), vz = (double[,,])vsdrift_z.Clone();
+                double[,,] Ex = (double[,,])Eave_x.Clone(), Ey = (double[,,])Eave_y.Clone(), Ez = (double[,,])Eave_z.Clone();
                 for (int icell = 0, loopTo = Ncel_x - 1; icell <= loopTo; icell++)
                 {
                     for (int jcell = 0, loopTo1 = Ncel_y - 1; jcell <= loopTo1; jcell++)
@@ -531,58 +541,55 @@ namespace simtracalc
                             if (dichtheidSputter[icell, jcell, kcell] != 0d)
                             {
                                 // Divide velocities by density to get velocity components
-                                vsdrift_x[icell, jcell, kcell] = vsdrift_x[icell, jcell, kcell] / dichtheidSputter[icell, jcell, kcell];
-                                vsdrift_y[icell, jcell, kcell] = vsdrift_y[icell, jcell, kcell] / dichtheidSputter[icell, jcell, kcell];
-                                vsdrift_z[icell, jcell, kcell] = vsdrift_z[icell, jcell, kcell] / dichtheidSputter[icell, jcell, kcell];
+                                vx[icell, jcell, kcell] = vsdrift_x[icell, jcell, kcell] / dichtheidSputter[icell, jcell, kcell];
+                                vy[icell, jcell, kcell] = vsdrift_y[icell, jcell, kcell] / dichtheidSputter[icell, jcell, kcell];
+                                vz[icell, jcell, kcell] = vsdrift_z[icell, jcell, kcell] / dichtheidSputter[icell, jcell, kcell];
                                 // Divide energy by density to get average energy
-                                Eave_x[icell, jcell, kcell] = Eave_x[icell, jcell, kcell] / dichtheidSputter[icell, jcell, kcell];
-                                Eave_y[icell, jcell, kcell] = Eave_y[icell, jcell, kcell] / dichtheidSputter[icell, jcell, kcell];
-                                Eave_z[icell, jcell, kcell] = Eave_z[icell, jcell, kcell] / dichtheidSputter[icell, jcell, kcell];
+                                Ex[icell, jcell, kcell] = Eave_x[icell, jcell, kcell] / dichtheidSputter[icell, jcell, kcell];
+                                Ey[icell, jcell, kcell] = Eave_y[icell, jcell, kcell] / dichtheidSputter[icell, jcell, kcell];
+                                Ez[icell, jcell, kcell] = Eave_z[icell, jcell, kcell] / dichtheidSputter[icell, jcell, kcell];
                             }
                             else
                             {
-                                vsdrift_x[icell, jcell, kcell] = 0;
-                                vsdrift_y[icell, jcell, kcell] = 0;
-                                vsdrift_z[icell, jcell, kcell] = 0;
-                                Eave_x[icell, jcell, kcell] = 0;
-                                Eave_y[icell, jcell, kcell] = 0;
-                                Eave_z[icell, jcell, kcell] = 0;
+                                vx[icell, jcell, kcell] = 0;
+                                vy[icell, jcell, kcell] = 0;
+                                vz[icell, jcell, kcell] = 0;
+                                Ex[icell, jcell, kcell] = 0;
+                                Ey[icell, jcell, kcell] = 0;
+                                Ez[icell, jcell, kcell] = 0;
                             }
 
-                            // This runs after the velocity and energy sums have been divided by
-                            // the cell's own total time, because that division needs the raw
-                            // total. Only after it is the time turned into a per-particle value by
-                            // dividing by Nsim.
-                            dichtheidSputter[icell, jcell, kcell] = dichtheidSputter[icell, jcell, kcell] / ModuleBegin.Nsim;
+                            // The velocity and energy sums are divided by the cell's raw total
+                            // time; the time written is a per-particle value, divided by Nsim.
+                            dichtheid[icell, jcell, kcell] = dichtheidSputter[icell, jcell, kcell] / ModuleBegin.Nsim;
                         }
                     }
                 }
 
                 path = System.IO.Path.Combine(densitySputterdir, "densitySputter.txt");
-                wegschrijvenArray(dichtheidSputter, path, delimiter);
+                wegschrijvenArray(dichtheid, path, delimiter);
                 path = System.IO.Path.Combine(densitySputterdir, "vsdriftx.txt");
-                wegschrijvenArray(vsdrift_x, path, delimiter);
+                wegschrijvenArray(vx, path, delimiter);
                 path = System.IO.Path.Combine(densitySputterdir, "vsdrifty.txt");
-                wegschrijvenArray(vsdrift_y, path, delimiter);
+                wegschrijvenArray(vy, path, delimiter);
                 path = System.IO.Path.Combine(densitySputterdir, "vsdriftz.txt");
-                wegschrijvenArray(vsdrift_z, path, delimiter);
+                wegschrijvenArray(vz, path, delimiter);
                 path = System.IO.Path.Combine(densitySputterdir, "Eavex.txt");
-                wegschrijvenArray(Eave_x, path, delimiter);
+                wegschrijvenArray(Ex, path, delimiter);
                 path = System.IO.Path.Combine(densitySputterdir, "Eavey.txt");
-                wegschrijvenArray(Eave_y, path, delimiter);
+                wegschrijvenArray(Ey, path, delimiter);
                 path = System.IO.Path.Combine(densitySputterdir, "Eavez.txt");
-                wegschrijvenArray(Eave_z, path, delimiter);
+                wegschrijvenArray(Ez, path, delimiter);
             }
 
             // write particle trajectories
             if (outputBanen)
             {
-                // The array is cut to the trajectories stored so far. writeTrajectoryData trims to
-                // the same length again, which then changes nothing.
-                M_banen = index_banen - 1;
-                Array.Resize(ref banen, M_banen + 1);
+                // The trajectories stored since the last save are written, and the index is reset
+                // so the next batch fills banen from slot 0 and is appended after them.
                 path = System.IO.Path.Combine(SIMTRAcalculation.outputpad, "trajectories.txt");
                 writeTrajectoryData(path, append);
+                index_banen = 0;
             }
 
             // write deposition per extra object
@@ -605,14 +612,15 @@ namespace simtracalc
                             MyProject.Computer.FileSystem.CreateDirectory(extraObjectPlaneDir);
                         if (moduleConfiguratie.extraVoorwerpen[layersIndex].vlakkenlijst[plansIndex].opslaanDepositie)
                         {
-                            for (int iLocalHit = 0, loopTo7 = Information.UBound(Hextra[layersIndex][plansIndex], 1); iLocalHit <= loopTo7; iLocalHit++)
+                            double[,,] Hgem = (double[,,])Hextra[layersIndex][plansIndex].Clone();
+                            for (int iLocalHit = 0, loopTo7 = Information.UBound(Hgem, 1); iLocalHit <= loopTo7; iLocalHit++)
                             {
-                                for (int jLocalHit = 0, loopTo8 = Information.UBound(Hextra[layersIndex][plansIndex], 2); jLocalHit <= loopTo8; jLocalHit++)
+                                for (int jLocalHit = 0, loopTo8 = Information.UBound(Hgem, 2); jLocalHit <= loopTo8; jLocalHit++)
                                 {
-                                    if (Hextra[layersIndex][plansIndex][iLocalHit, jLocalHit, 0] != 0d)
+                                    if (Hgem[iLocalHit, jLocalHit, 0] != 0d)
                                     {
                                         for (int k_ExtraObject = 1; k_ExtraObject <= 6; k_ExtraObject++)
-                                            Hextra[layersIndex][plansIndex][iLocalHit, jLocalHit, k_ExtraObject] = Hextra[layersIndex][plansIndex][iLocalHit, jLocalHit, k_ExtraObject] / Hextra[layersIndex][plansIndex][iLocalHit, jLocalHit, 0];
+                                            Hgem[iLocalHit, jLocalHit, k_ExtraObject] = Hgem[iLocalHit, jLocalHit, k_ExtraObject] / Hgem[iLocalHit, jLocalHit, 0];
                                     }
                                 }
                             }
@@ -622,16 +630,16 @@ namespace simtracalc
                                 string bestand = System.IO.Path.Combine(extraObjectPlaneDir, string.Format("{0}.txt", columns[iFile]));
                                 using (var bestandstream = MyProject.Computer.FileSystem.OpenTextFileWriter(bestand, false, utf8nobom))
                                 {
-                                    int col_aantal = Information.UBound(Hextra[layersIndex][plansIndex], 1) + 1;
-                                    int row_aantal = Information.UBound(Hextra[layersIndex][plansIndex], 2) + 1;
+                                    int col_aantal = Information.UBound(Hgem, 1) + 1;
+                                    int row_aantal = Information.UBound(Hgem, 2) + 1;
                                     bestandstream.WriteLine(Conversions.ToString(col_aantal) + "\t" + Conversions.ToString(row_aantal) + "\t" + Conversions.ToString(deeltjeNr + 1) + "\t" + toplineData[iFile]);
                                     int numCols = col_aantal - 1;
                                     for (int icol = 0; icol <= numCols; icol++)
                                     {
                                         int numCols1 = row_aantal - 2;
                                         for (int irow = 0; irow <= numCols1; irow++)
-                                            bestandstream.Write(Conversions.ToString(Hextra[layersIndex][plansIndex][icol, irow, iFile]) + "\t");
-                                        bestandstream.Write(Hextra[layersIndex][plansIndex][icol, row_aantal - 1, iFile]);
+                                            bestandstream.Write(Conversions.ToString(Hgem[icol, irow, iFile]) + "\t");
+                                        bestandstream.Write(Hgem[icol, row_aantal - 1, iFile]);
                                         bestandstream.Write("\r\n");
                                     }
                                 }
@@ -1234,7 +1242,6 @@ namespace simtracalc
         public static void writeTrajectoryData(string bestand, bool append)
         {
             M_banen = index_banen - 1;
-            Array.Resize(ref banen, M_banen + 1);
             using (var bestandstream = MyProject.Computer.FileSystem.OpenTextFileWriter(bestand, append, utf8nobom))
             {
                 int loopTo = M_banen;

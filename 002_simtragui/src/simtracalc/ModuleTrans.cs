@@ -522,10 +522,10 @@ namespace simtracalc
                 // Holds n_z, which is the cosine of the polar angle of the old direction.
                 double n_xOld = n_z;
                 double cosThetaLab = Math.Sqrt(1 - Math.Pow(n_z, 2.0));
-                // Divides by sin of the polar angle; a direction exactly along z gives division by
-                // zero.
-                double cosPhiLab = n_x / cosThetaLab;
-                double sinPhiLab = n_y / cosThetaLab;
+                // Divides by sin of the polar angle. A direction exactly along z has no azimuth of
+                // its own, so the x axis serves as its reference.
+                double cosPhiLab = cosThetaLab == 0 ? 1 : n_x / cosThetaLab;
+                double sinPhiLab = cosThetaLab == 0 ? 0 : n_y / cosThetaLab;
                 double hulp1 = Math.Sin(theta_lab) * Math.Cos(phi_lab);
                 double hulp2 = Math.Sin(theta_lab) * Math.Sin(phi_lab);
                 double hulp3 = Math.Cos(theta_lab);
@@ -764,8 +764,9 @@ namespace simtracalc
         {
             double AO = v1_z / v1;
             double BO = Math.Sqrt(1 - Math.Pow(AO, 2.0));
-            double CO = v1_x / (v1 * BO);
-            double DO = v1_y / (v1 * BO);
+            // A velocity exactly along z takes the x axis as its azimuth reference, as in zone I.
+            double CO = BO == 0 ? 1 : v1_x / (v1 * BO);
+            double DO = BO == 0 ? 0 : v1_y / (v1 * BO);
             // Cosine of the angle between particle and gas velocity from the cosine rule; clipped
             // to [-1,1] against rounding.
             double EO = (Math.Pow(v1, 2) + Math.Pow(v2, 2) - Math.Pow(vR, 2)) / (2 * v1 * v2);

@@ -439,7 +439,7 @@ namespace simtracalc
                                 moduleConfiguratie.s = sWand;
                             }
                         }
-                        else
+                        else if (ModuleTrans.n_x < 0.0)
                         {
                             double sWand = (moduleConfiguratie.x_min - ModuleTrans.pos_x) / ModuleTrans.n_x;
                             if (sWand < moduleConfiguratie.s)
@@ -464,7 +464,7 @@ namespace simtracalc
                                 moduleConfiguratie.s = sWand;
                             }
                         }
-                        else
+                        else if (ModuleTrans.n_y < 0.0)
                         {
                             double sWand = (moduleConfiguratie.y_min - ModuleTrans.pos_y) / ModuleTrans.n_y;
                             if (sWand < moduleConfiguratie.s)
@@ -486,7 +486,7 @@ namespace simtracalc
                                 moduleConfiguratie.s = sWand;
                             }
                         }
-                        else
+                        else if (ModuleTrans.n_z < 0.0)
                         {
                             double sWand = (moduleConfiguratie.z_min - ModuleTrans.pos_z) / ModuleTrans.n_z;
                             if (sWand < moduleConfiguratie.s)
@@ -514,7 +514,7 @@ namespace simtracalc
                                 moduleConfiguratie.s = sWand;
                             }
                         }
-                        else
+                        else if (ModuleTrans.n_z < 0.0)
                         {
                             double sWand = (moduleConfiguratie.z_min - ModuleTrans.pos_z) / ModuleTrans.n_z;
                             if (sWand < moduleConfiguratie.s)
@@ -901,7 +901,7 @@ namespace simtracalc
                                 moduleConfiguratie.s = sWand;
                             }
                         }
-                        else
+                        else if (ModuleTrans.n_x < 0.0)
                         {
                             double sWand = (moduleConfiguratie.x_min - ModuleTrans.pos_x) / ModuleTrans.n_x;
                             if (sWand < moduleConfiguratie.s)
@@ -923,7 +923,7 @@ namespace simtracalc
                                 moduleConfiguratie.s = sWand;
                             }
                         }
-                        else
+                        else if (ModuleTrans.n_y < 0.0)
                         {
                             double sWand = (moduleConfiguratie.y_min - ModuleTrans.pos_y) / ModuleTrans.n_y;
                             if (sWand < moduleConfiguratie.s)

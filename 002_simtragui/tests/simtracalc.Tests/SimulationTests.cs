@@ -145,21 +145,92 @@ namespace simtracalc.Tests
             Assert.True(Run(out _, out string log, "energyDistribution srim", "srimType sputtered", "srimFile " + srim, "angularDistribution srim", "-c_i"), log);
         }
 
+        /// <summary>
+        /// The changes that turn the example into a fromFile run of these start rows (x y z E nx ny nz),
+        /// each repeated the given number of times, with further changes after them.
+        /// </summary>
+        static string[] FromFile(string[] rows, int repetition, params string[] more)
+        {
+            string start = Path.Combine(Path.GetTempPath(), "start_" + Guid.NewGuid().ToString("N") + ".txt");
+            File.WriteAllLines(start, new[] { "x\ty\tz\tE\tnx\tny\tnz" }.Concat(rows.Select(r => r.Replace(' ', '\t'))));
+            return new[] { "sourceType fromFile", "fileInitial " + start, "repetition " + repetition,
+                "-numberOfParticles", "-energyDistribution", "-maxIonEnergy", "-angularDistribution", "-c_i", "-magnetronObject", "-position", "-orientation", "-shape", "-0", "-}" }.Concat(more).ToArray();
+        }
+
+        static string[][] Rows(string file) =>
+            File.ReadLines(file).Skip(1).Select(l => l.Split(new[] { '\t' }, StringSplitOptions.RemoveEmptyEntries)).ToArray();
+
+        static bool NoFailedParticle(string output) => File.ReadAllText(Path.Combine(output, "errors.txt")).Trim() == "";
+
         [Fact]
         public void Run_from_file_of_start_data_completes()
         {
-            string start = Path.Combine(Path.GetTempPath(), "start_" + Guid.NewGuid().ToString("N") + ".txt");
-            File.WriteAllLines(start, new[] { "x\ty\tz\tE\tnx\tny\tnz", "0\t0\t0.2\t10\t0\t0\t1", "0.01\t0\t0.2\t5\t0.6\t0\t0.8" });
-            Assert.True(Run(out string output, out string log, "sourceType fromFile", "fileInitial " + start, "repetition 3",
-                "-numberOfParticles", "-energyDistribution", "-maxIonEnergy", "-angularDistribution", "-c_i", "-magnetronObject", "-position", "-orientation", "-shape", "-0", "-}"), log);
+            Assert.True(Run(out string output, out string log, FromFile(new[] { "0 0 0.2 10 0 0 1", "0.01 0 0.2 5 0.6 0 0.8" }, 3)), log);
             Assert.True(File.Exists(Path.Combine(output, "depositionChamber", "zmax", "N.txt")));
         }
 
         [Fact]
-        public void Planar_monitor_run_saves_its_wall()
+        public void Start_directions_along_an_axis_reach_their_walls()
         {
-            Assert.True(Run(out string output, out string log, "shapeChamber planarmonitor|400 400 400 10 1", "chamberWallsGrid 10 10 10", "saveDepositionWall 1"), log);
-            Assert.True(File.Exists(Path.Combine(output, "specificInformation.txt")));
+            // without gas each particle flies straight to the wall it points at: 1 xmin, 2 xmax, 3 ymin, 4 ymax, 5 zmin, 6 zmax
+            string[] rows = { "0 0 0.2 10 0 0 1", "0 0 0.2 10 0 0 -1", "0 0 0.2 10 1 0 0", "0 0 0.2 10 -1 0 0", "0 0 0.2 10 0 1 0", "0 0 0.2 10 0 -1 0" };
+            int[] walls = { 6, 5, 2, 1, 4, 3 };
+            Assert.True(Run(out string output, out string log, FromFile(rows, 5, "pressure 0.000001", "saveOnAllSurfaces")), log);
+            var ends = Rows(Path.Combine(output, "deposition.txt"));
+            Assert.Equal(30, ends.Length);
+            Assert.All(ends, e => Assert.Equal(new[] { "1", walls[int.Parse(e[0]) % 6].ToString() }, e.Skip(1).Take(2)));
+            // in the gas the first collision turns them, at 10 eV (zone I) and at 0.3 eV (zone II)
+            Assert.True(Run(out output, out log, FromFile(rows.Concat(rows.Select(r => r.Replace(" 10 ", " 0.3 "))).ToArray(), 5, "saveOnAllSurfaces")), log);
+            Assert.Equal(60, Rows(Path.Combine(output, "deposition.txt")).Length);
+            Assert.True(NoFailedParticle(output));
+        }
+
+        [Fact]
+        public void Partial_saves_end_with_the_files_of_one_save()
+        {
+            // The first row starts outside the chamber, so the batches between saves end different numbers of particles.
+            string[] rows = { "0 0 0.5 10 0 0 1", "0 0 0.2 10 0.6 0 0.8", "0.01 0 0.2 20 0 0.6 -0.8", "0 0.02 0.1 5 -0.36 0.48 0.8" };
+            string[] options = { "saveDepositionWall 1 2 3 4 5 6", "densityData 4 4 4", "saveOnAllSurfaces", "trajectories" };
+            Assert.True(Run(out string whole, out string log, FromFile(rows, 50, options)), log);
+            Assert.True(Run(out string parts, out log, FromFile(rows, 50, options.Concat(new[] { "numberOfParticles 0 30" }).ToArray())), log);
+            var files = Directory.GetFiles(whole, "*.txt", SearchOption.AllDirectories).Select(f => f.Substring(whole.Length)).Where(f => !f.EndsWith("specificInformation.txt")).ToList();
+            Assert.Contains(Path.Combine("densityData", "densitySputter.txt"), files.Select(f => f.TrimStart(Path.DirectorySeparatorChar)));
+            foreach (string file in files)
+                Assert.True(File.ReadAllText(whole + file) == File.ReadAllText(parts + file), file + " differs");
+            // 150 of the 200 particles end in the chamber, each once in the list of end points and of trajectories
+            var ends = Rows(Path.Combine(parts, "deposition.txt"));
+            Assert.Equal(150, ends.Select(e => e[0]).Distinct().Count());
+            Assert.Equal(150, ends.Length);
+            var starts = File.ReadLines(Path.Combine(parts, "trajectories.txt")).Where(l => l.Split('\t').Length == 2).Select(l => l.Split('\t')[0]).ToList();
+            Assert.Equal(150, starts.Distinct().Count());
+            Assert.Equal(150, starts.Count);
+        }
+
+        [Fact]
+        public void Rotatable_target_launch_cells_fall_in_the_bins_of_their_start_angles()
+        {
+            // start angles 1.7 to 2.7 rad around the cylinder (a = x, b = -z); 4 angle bins over -pi..pi, so all lie in bin 3
+            string racetrack = Path.Combine(Path.GetTempPath(), "rotatable_" + Guid.NewGuid().ToString("N") + ".txt");
+            File.WriteAllLines(racetrack, new[] { "2 1", "0 0.1", "0 1", "1.7 0", "2.2 0.5", "2.7 1" });
+            Assert.True(Run(out string output, out string log, "sourceType cylindricalTarget", "numberOfParticles 100",
+                "shape|0\ncylinderpiece target\n0 -0.05 0\n0 0.05 0\n0.03 -0.05 0\n180\n1 4 1",
+                "surfaceSputters 1", "fileRaceTrack " + racetrack, "racetrackType rotatable",
+                "object collector {\nposition 0 0 0.01\norientation 0 0 0\nshape\n0\nplanepiece floor\n0 0 0\n1 0 0\n0 1 0\n1 0 0.19 0.19 0 0\n1 2 2\n}"), log);
+            // launch cell, hit cell, count
+            var cells = File.ReadLines(Path.Combine(output, "depositionDummyObjects", "collector", "floor", "LaunchAndHitCells.txt")).Select(l => l.Split('\t')).ToList();
+            Assert.NotEmpty(cells);
+            Assert.All(cells, c => Assert.Equal("3", c[0]));
+        }
+
+        [Fact]
+        public void Planar_monitor_run_saves_its_wall_and_the_particles_on_it()
+        {
+            Assert.True(Run(out string output, out string log, "shapeChamber planarmonitor|400 400 400 10 1", "chamberWallsGrid 10 10 10", "saveDepositionWall 1", "saveIndividualData", "numberOfParticles 100"), log);
+            Assert.True(NoFailedParticle(output));
+            string monitor = Path.Combine(output, "depositionChamber", "monitor");
+            double arrived = File.ReadLines(Path.Combine(monitor, "N.txt")).Skip(1).SelectMany(l => l.Split('\t')).Sum(double.Parse);
+            Assert.True(arrived > 0);
+            Assert.Equal(arrived, Rows(Path.Combine(monitor, "ParticleData.txt")).Length);
         }
     }
 }
