@@ -2333,9 +2333,9 @@ namespace simtra_gui
 
         /// <summary>
         /// Copies pending text-box values into the model before writing. Any non-numeric field
-        /// aborts the save with nothing written.
+        /// aborts the save with nothing written. Returns whether the file was written.
         /// </summary>
-        private void SaveInputFile()
+        private bool SaveInputFile()
         {
             double chamberValue;
             if (UtilityMod.vacuumChamber != null)
@@ -2347,7 +2347,7 @@ namespace simtra_gui
                 else
                 {
                     Interaction.MsgBox("temperature value is non numeric.", MsgBoxStyle.OkOnly, null);
-                    return;
+                    return false;
                 }
                 if (double.TryParse(UtilityMod.frmOverview.TBoxP.Text, out chamberValue))
                 {
@@ -2356,7 +2356,7 @@ namespace simtra_gui
                 else
                 {
                     Interaction.MsgBox("Pressure value is non numeric.", MsgBoxStyle.OkOnly, null);
-                    return;
+                    return false;
                 }
             }
 
@@ -2373,7 +2373,7 @@ namespace simtra_gui
                 else
                 {
                     Interaction.MsgBox("x value is non numeric", MsgBoxStyle.OkOnly, null);
-                    return;
+                    return false;
                 }
                 if (double.TryParse(UtilityMod.frmConfig.TBoxPosY.Text, out position))
                 {
@@ -2384,7 +2384,7 @@ namespace simtra_gui
                 else
                 {
                     Interaction.MsgBox("y value is non numeric", MsgBoxStyle.OkOnly, null);
-                    return;
+                    return false;
                 }
                 if (double.TryParse(UtilityMod.frmConfig.TboxPosZ.Text, out position))
                 {
@@ -2395,7 +2395,7 @@ namespace simtra_gui
                 else
                 {
                     Interaction.MsgBox("z value is non numeric", MsgBoxStyle.OkOnly, null);
-                    return;
+                    return false;
                 }
             }
 
@@ -2409,7 +2409,7 @@ namespace simtra_gui
                     string file = string.Empty;
                     // If the user cancels the save dialog, nothing is written.
                     if (!UtilityMod.BrowseToSaveSimtraFile(ref file, "input"))
-                        return;
+                        return false;
                     UtilityMod.currentSimtraFilename = file;
                 }
                 if (string.IsNullOrEmpty(UtilityMod.outputdir))
@@ -2425,7 +2425,9 @@ namespace simtra_gui
                 UtilityMod.WriteStringToFile(UtilityMod.currentSimtraFilename, content);
                 SetMainWindowTitle("SIMTRA: " + UtilityMod.currentSimtraFilename);
                 UpdateRecentFiles();
+                return true;
             }
+            return false;
         }
 
         internal void AddSimtraObject(SimtraObject so)
@@ -2470,9 +2472,10 @@ namespace simtra_gui
                 BackgroundWorker1.CancelAsync();
                 return;
             }
-            // The file is saved before the run, so the worker reads the current setup. The run
-            // still starts if that save returned early.
-            SaveInputFile();
+            // The file is saved before the run, so the worker reads the current setup. When the
+            // save is refused, nothing is started.
+            if (!SaveInputFile())
+                return;
             ToolStripButtonStartSim.Enabled = false;
             try
             {

@@ -1217,6 +1217,8 @@ namespace simtra_gui
                     simtraObjectList[index2].Z = vector3dArray[index2].Z;
                 }
             }
+            // The movements start from the objects' own poses again, as after Stop.
+            this.resetObjectPositions();
             return true;
         }
 
@@ -1310,7 +1312,7 @@ namespace simtra_gui
                 if (R[2, 2] >= 0.9999999)
                 {
                     double x1 = 0.0;
-                    double x2 = Math.Atan2(R[1, 0], R[0, 0]);
+                    double x2 = Math.Atan2(R[0, 1], R[0, 0]);
                     numArray[0] = Utility.rad2deg(x2);
                     numArray[1] = Utility.rad2deg(x1);
                     numArray[2] = Utility.rad2deg(x);

@@ -258,8 +258,15 @@ namespace simtra_gui
             {
 
                 // A new chamber is built on every accept, also when editing, so the two save flags
-                // are only ever set to true here.
+                // are only ever set to true here. An edited chamber keeps the options of the one it
+                // replaces that this form does not show.
+                simtradraw.VacuumChamber formerChamber = vacuumChamber;
                 vacuumChamber = createVacuumChamber(chamberParameters, temperature, pressure, sputterGas);
+                if (formerChamber != null)
+                {
+                    vacuumChamber.saveAllSurf = formerChamber.saveAllSurf;
+                    vacuumChamber.saveTrajectories = formerChamber.saveTrajectories;
+                }
 
                 if (CheckBoxChamberWalls.Checked)
                 {

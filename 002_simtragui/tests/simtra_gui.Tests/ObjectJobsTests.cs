@@ -246,7 +246,10 @@ namespace simtra_gui.Tests
             Assert.Equal("cylinder", UtilityMod.frmOverview.ButtonChamberType.Text);
             Assert.Equal(0.4, UtilityMod.frmGLSetup.cam.target.Z, 9);
 
-            // Edit selected: the dialog opens on the chamber's values; a cuboid replaces it.
+            // Edit selected: the dialog opens on the chamber's values; a cuboid replaces it and keeps
+            // the options ticked in the Overview.
+            UtilityMod.frmOverview.CheckBoxSaveAllSurf.Checked = true;
+            UtilityMod.frmOverview.CheckBoxSaveTrajectories.Checked = true;
             UtilityMod.frmConfig.TreeView1.SelectedNode = UtilityMod.frmConfig.TreeView1.Nodes[0];
             string[] shown = null;
             using (new User(("SIMTRA : Chamber design", f =>
@@ -264,7 +267,9 @@ namespace simtra_gui.Tests
             Assert.Equal("cuboid", UtilityMod.vacuumChamber.shape);
             Assert.Equal(new[] { 0.5, 0.5, 0.6 }, UtilityMod.vacuumChamber.parameters);
             Assert.Equal("Kr", UtilityMod.vacuumChamber.gasElement.symbol);
+            Assert.True(UtilityMod.vacuumChamber.saveAllSurf && UtilityMod.vacuumChamber.saveTrajectories);
             Assert.Equal("cuboid", UtilityMod.frmOverview.ButtonChamberType.Text);
+            Assert.True(UtilityMod.frmOverview.CheckBoxSaveAllSurf.Checked && UtilityMod.frmOverview.CheckBoxSaveTrajectories.Checked);
         }
 
         /// <summary>

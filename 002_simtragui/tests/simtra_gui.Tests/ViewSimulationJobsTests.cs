@@ -169,6 +169,23 @@ namespace simtra_gui.Tests
             }
         }
 
+        /// <summary>A temperature the save refuses: the run went ahead with the file saved before.</summary>
+        [Fact]
+        public void StartCurrent_WithARefusedTemperature_StartsNoRun()
+        {
+            string dir = NewDocument(100);
+            Main.SaveToolStripMenuItem.PerformClick();
+            Main.OverviewToolStripMenuItem.PerformClick();
+            UtilityMod.frmOverview.TBoxTemp.Text = "";
+            answered.Clear();
+
+            Main.StartCurrentToolStripMenuItem.PerformClick();
+
+            Assert.False(Main.BackgroundWorker1.IsBusy);
+            Assert.DoesNotContain("Trial version", answered);
+            Assert.False(Directory.Exists(Path.Combine(dir, "run")));
+        }
+
         [Fact]
         public void StartMultiple_RunsTheInputFilesOfAFolderAndShowsTheRunLog()
         {
@@ -228,17 +245,22 @@ namespace simtra_gui.Tests
             Assert.Equal(Matrix4d.Identity, source.MovementMatrix);
 
             // Create files: the start and one file per 30° step; in step 1 the source has turned
-            // 30° about the axis.
+            // +30° about the axis (position, and orientation phi theta psi), and the movement is
+            // reset afterwards, as Stop does.
             movement.ButtonCreateFiles.PerformClick();
             Assert.Equal(new[] { "step0000.sin", "step0001.sin", "step0002.sin", "step0003.sin" }, Directory.GetFiles(output, "step*.sin").Select(Path.GetFileName).OrderBy(n => n));
-            string position = File.ReadLines(Path.Combine(output, "step0001.sin")).SkipWhile(l => !l.StartsWith("magnetronObject")).ElementAt(1);
-            double[] xyz = position.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries).Skip(1).Select(double.Parse).ToArray();
-            double[] turned = { 0.1 - 0.1 * Math.Cos(Math.PI / 6), -0.1 * Math.Sin(Math.PI / 6), 0.05 };
-            for (int i = 0; i < 3; i++)
-                Assert.Equal(turned[i], xyz[i], 9);
+            string step1 = File.ReadAllText(Path.Combine(output, "step0001.sin"));
+            var pose = File.ReadLines(Path.Combine(output, "step0001.sin")).SkipWhile(l => !l.StartsWith("magnetronObject")).Skip(1).Take(2)
+                .Select(l => l.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries).Skip(1).Select(double.Parse).ToArray()).ToArray();
+            double[][] turned = { new[] { 0.1 - 0.1 * Math.Cos(Math.PI / 6), -0.1 * Math.Sin(Math.PI / 6), 0.05 }, new[] { 0, 0, 30.0 } };
+            for (int i = 0; i < 6; i++)
+                Assert.Equal(turned[i / 3][i % 3], pose[i / 3][i % 3], 9);
+            Assert.Equal(Matrix4d.Identity, source.MovementMatrix);
 
-            // Start current with a movement runs every step file as a batch.
+            // Start current with a movement writes the step files again, from the same poses, and
+            // runs every one as a batch.
             Main.StartCurrentToolStripMenuItem.PerformClick();
+            Assert.Equal(step1, File.ReadAllText(Path.Combine(output, "step0001.sin")));
             Assert.Equal("4", UtilityMod.frmSimulations.LabelCompletedFiles.Text);
             Assert.True(File.Exists(Path.Combine(output, "step0003", "specificInformation.txt")));
             UtilityMod.frmSimulations.Close();
