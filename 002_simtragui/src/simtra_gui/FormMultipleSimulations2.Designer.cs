@@ -21,6 +21,10 @@ namespace simtra_gui
 		{
 			try
 			{
+				if (disposing && elapTimer != null)
+				{
+					elapTimer.Dispose();
+				}
 				if (disposing && components != null)
 				{
 					components.Dispose();
@@ -703,7 +707,7 @@ namespace simtra_gui
 			LabelCompletedFiles.Text = string.Empty;
 			LabelRuntime.Text = string.Empty;
 
-			ButtonStartSimulations.Enabled = false;
+			updateInputFiles();
 			ButtonCancel.Enabled = false;
 		}
 
@@ -818,7 +822,7 @@ namespace simtra_gui
 				LabelStatus.Text = "Cancelled";
 				ProgressBar1.Value = 0;
 				return;
-			} else if (Conversions.ToBoolean(e.Result)) {
+			} else if (e.Error == null && Conversions.ToBoolean(e.Result)) {
 				LabelStatus.Text = "Completed succesfully";
 				completedFiles += 1;
 			} else {
@@ -877,7 +881,7 @@ namespace simtra_gui
 					runlogBatchrun.AppendLine(simtracalc.SIMTRAcalculation.runlog.ToString());
 					runlogBatchrun.AppendLine("BATCHRUN CANCELLED.");
 					break;
-				} else if (Conversions.ToBoolean(lastRunWorkerCompletedEventArgs.Result)) {
+				} else if (lastRunWorkerCompletedEventArgs.Error == null && Conversions.ToBoolean(lastRunWorkerCompletedEventArgs.Result)) {
 					x.Status = UtilityMod.FileStatus.Finished;
 				} else {
 					x.Status = UtilityMod.FileStatus.Skipped;
