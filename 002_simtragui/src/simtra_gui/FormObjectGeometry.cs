@@ -286,7 +286,10 @@ namespace simtra_gui
 				// Cleared before the reset so that resetGBoxSurfPara also blanks the surface type
 				// and name, not only the size boxes.
 				isEditSurf = false;
+				Surface selectedSurf = currentSurf;
+				currentSurf = null;
 				resetGBoxSurfPara();
+				currentSurf = selectedSurf;
 			}
 		}
 
