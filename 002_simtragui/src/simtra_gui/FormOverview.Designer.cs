@@ -881,7 +881,7 @@ namespace simtra_gui
 			if (UtilityMod.listOfMagnetrons.Count != 0)
 			{
 				double valNs;
-				if (double.TryParse(TBoxNsim.Text, out valNs))
+				if (double.TryParse(TBoxNsim.Text, out valNs) && Math.Round(valNs) >= int.MinValue && Math.Round(valNs) <= int.MaxValue)
 				{
 					UtilityMod.listOfMagnetrons[0].Nsim = checked((int)Math.Round(valNs));
 				}
@@ -900,7 +900,7 @@ namespace simtra_gui
 			if (UtilityMod.listOfMagnetrons.Count != 0)
 			{
 				double valNAs;
-				if (double.TryParse(TBoxAutosave.Text, out valNAs))
+				if (double.TryParse(TBoxAutosave.Text, out valNAs) && Math.Round(valNAs) >= int.MinValue && Math.Round(valNAs) <= int.MaxValue)
 				{
 					UtilityMod.listOfMagnetrons[0].NautoSave = checked((int)Math.Round(valNAs));
 				}
