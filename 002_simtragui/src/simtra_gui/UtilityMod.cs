@@ -227,7 +227,7 @@ namespace simtra_gui
 										int UB = Information.UBound(fields);
 										for (int ii = 2; ii <= UB; ii++)
 										{
-										outputfolder = outputfolder + fields[ii];
+										outputfolder = outputfolder + " " + fields[ii];
 										}
 									}
 									// A path starting with "." is relative to basepath, and
@@ -1056,6 +1056,7 @@ namespace simtra_gui
 							log.AppendFormat("Line {0}: value for surface data collection should either be 0, 1, 2 or 3." , lineNr).AppendLine();
 						}
 
+						saveN = false; colEn = false; NColl = false; ScatAngle = false; Path = false; Flight = false; LaunchHit = false; cos = false;
 						// Keys start at token 3 and are matched case-insensitively. For example,
 						// "1 10 20 N E cos" gives N1 10, N2 20 and turns on SaveN, SaveEnergy and
 						// SaveCosIncidence.
