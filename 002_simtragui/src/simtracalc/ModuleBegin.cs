@@ -221,9 +221,15 @@ namespace simtracalc
 						// This is the maximum energy transfer factor 4*m1*m2/(m1+m2)^2. The atomic
 						// mass unit cancels out, and equal masses give exactly 1.
 						double Gamma = 4*(massRatioTrans*massRatio)/(Math.Pow((massRatioTrans+massRatio),2));
-						// E1 can come out negative at low ion energy or high U_s. FT_Emax then
-						// still squares it.
+						// E1 is not positive at low ion energy or high U_s: no particle is then
+						// sputtered, so the run is aborted.
 						double E1 = (0.4*Gamma)*0.733*E_ion - U_s;
+						if (E1 <= 0)
+						{
+							SIMTRAcalculation.runlog.AppendLine("The ion energy is too low to sputter the transported element (Thomson cutoff energy not positive)");
+							SIMTRAcalculation.runlog.AppendLine("Simulation aborted");
+							SIMTRAcalculation.terminate = true;
+						}
 						// FT_Emax is the cumulative Thomson value at the cutoff E1, and
 						// genereerVertrekEnergieRichting uses it as the ceiling for its uniform
 						// draw. For example, E1 = 3*U_s gives 9/16 = 0.5625.
@@ -598,7 +604,7 @@ namespace simtracalc
             while (!done)
             {
                 // ranodmly throw a couple of values at once
-                r = rmax * ModuleTrans.rand.genrand_real2() + rmin;
+                r = Math.Sqrt(rmin * rmin + (rmax * rmax - rmin * rmin) * ModuleTrans.rand.genrand_real2());
 
                 // check where to interpolate the emisivity of the target
                 int[] interpIndex = getIntervalIndices(xval, r);
