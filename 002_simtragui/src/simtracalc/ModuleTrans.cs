@@ -407,6 +407,10 @@ namespace simtracalc
                                 E_lab = 0.5 * m_s * Math.Pow(v_s, 2) / eLading;
                             }
                         }
+                        // The velocity follows the kept direction and the speed set above.
+                        v_1x = v_s * n_x;
+                        v_1y = v_s * n_y;
+                        v_1z = v_s * n_z;
                     }
                     else
                     {
@@ -631,6 +635,10 @@ namespace simtracalc
             }
 
             inlezenTabelTheta(SIMTRAcalculation.basispad + Path.DirectorySeparatorChar + "scatteringAngleTables" + Path.DirectorySeparatorChar + bestand, ref tabelTheta, ref M_tabelTheta, ref N_p);
+            if (SIMTRAcalculation.terminate)
+            {
+                return;
+            }
             if (isAlgemenePotentiaal == false)
             {
                 // Universal tables are in reduced units, so energies are shifted by log10(e^2 Z_s
