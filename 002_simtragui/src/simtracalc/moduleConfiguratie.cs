@@ -1241,8 +1241,8 @@ namespace simtracalc
             else
             {
                 // Wall faces are 1-based, so chamberWallIndividualData needs one list per wall
-                // face.
-                if (ModuleData.saveChamberIndiData)
+                // face. Face 0, the bottom disc of cylinderD and kleinemonitor_oud, has no list.
+                if (ModuleData.saveChamberIndiData && moduleConfiguratie.vlak > 0)
                 {
                     double[] wandData = new double[]
                     {
