@@ -33,6 +33,8 @@ namespace simtradraw
             {
                 _smallRadius = value;
                 CalcLocalVertices();
+                dotsPerCircle = (int)Math.Round((double)localVertices.Count / numberOfCircles);
+                setIndices();
             }
         }
         public double LargeRadius
@@ -66,6 +68,7 @@ namespace simtradraw
                 // here as well as the vertices.
                 _dtheta = Utility.deg2rad(value);
                 CalcLocalVertices();
+                dotsPerCircle = (int)Math.Round((double)localVertices.Count / numberOfCircles);
                 setIndices();
             }
         }
