@@ -53,6 +53,7 @@ namespace simtradraw
                 {
                     _dtheta = Utility.deg2rad(value);
                     CalcLocalVertices();
+                    dotsPerCircle = (int)Math.Round((double)localVertices.Count / numberOfCircles);
                     setIndices();
                 }
             }
