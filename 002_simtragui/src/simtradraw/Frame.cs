@@ -102,7 +102,7 @@ namespace simtradraw
         public override Surface clone()
         {
             Frame copy;
-            copy = new Frame(r1, r2, r3, parameters, Name);
+            copy = new Frame(r1, r2, r3, (double[])parameters.Clone(), Name);
             copySharedProperties(ref copy);
             return copy;
         }

@@ -77,7 +77,7 @@ namespace simtradraw
         public override Surface clone()
         {
             OtherPerforatedPlane copy;
-            copy = new OtherPerforatedPlane(r1, r2, r3, parameters, Name);
+            copy = new OtherPerforatedPlane(r1, r2, r3, (double[])parameters.Clone(), Name);
             copySharedProperties(ref copy);
             return copy;
         }

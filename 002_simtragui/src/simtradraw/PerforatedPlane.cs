@@ -264,8 +264,9 @@ namespace simtradraw
                 else if (Out2 > In1)
                 {
                     Interaction.MsgBox("da goa nie goan wi");
-                    // Returns before the counts are updated, so localVertices is empty while the
-                    // old counts remain.
+                    // Returns with localVertices empty, so both counts are set to zero first.
+                    numberOfInnerVertices = 0;
+                    numberOfOuterVertices = 0;
                     return;
                 }
             }
@@ -366,7 +367,7 @@ namespace simtradraw
         public override Surface clone()
         {
             PerforatedPlane copy;
-            copy = new PerforatedPlane(r1, r2, r3, parameters, Name);
+            copy = new PerforatedPlane(r1, r2, r3, (double[])parameters.Clone(), Name);
             copySharedProperties(ref copy);
             return copy;
         }

@@ -152,8 +152,8 @@ namespace simtradraw
         /// <returns></returns>
         public override Surface clone()
         {
-            // The parameter array is passed by reference, so the clone and this ring share it.
-            Ring s = new Ring(this.r1, this.r2, this.r3, this.parameters, this.Name);
+            // The clone gets its own copy of the parameter array.
+            Ring s = new Ring(this.r1, this.r2, this.r3, (double[])this.parameters.Clone(), this.Name);
             this.copySharedProperties(ref s);
             return s;
         }

@@ -132,8 +132,8 @@ namespace simtradraw
         /// <returns></returns>
         public override Surface clone()
         {
-            // The parameter array is passed by reference, so the clone and this sector share it.
-            RingSector s = new RingSector(this.r1, this.r2, this.r3, this.parameters, this.Name);
+            // The clone gets its own copy of the parameter array.
+            RingSector s = new RingSector(this.r1, this.r2, this.r3, (double[])this.parameters.Clone(), this.Name);
             this.copySharedProperties(ref s);
             return s;
         }
