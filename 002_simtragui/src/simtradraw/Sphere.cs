@@ -53,9 +53,9 @@ namespace simtradraw
                 {
                     _dtheta = Utility.deg2rad(value);
                     CalcLocalVertices();
-                    // This setter does not recompute lastIndexTopFan or lastIndexLatCircles. Only
-                    // the constructors and UpdateDimensions refresh them.
+                    // The index boundaries used by drawTriangles are recomputed after the indices.
                     setIndices();
+                    calcIndexBounds();
                 }
             }
         }
@@ -70,6 +70,7 @@ namespace simtradraw
                     _dphi = Utility.deg2rad(value);
                     CalcLocalVertices();
                     setIndices();
+                    calcIndexBounds();
                 }
             }
         }
@@ -118,12 +119,12 @@ namespace simtradraw
                 // Each band between adjacent circles contributes 6 indices per quad. For a full
                 // circle there are dotsPerCircle quads, because of the wrap-around pair; otherwise
                 // there are dotsPerCircle - 1.
-                lastIndexLatCircles = ((numberOfLatitudeCircles - 1) * dotsPerCircle) * 6;
+                lastIndexLatCircles = lastIndexTopFan + ((numberOfLatitudeCircles - 1) * dotsPerCircle) * 6;
             }
             else
             {
                 lastIndexTopFan = dotsPerCircle;
-                lastIndexLatCircles = ((numberOfLatitudeCircles - 1) * (dotsPerCircle - 1)) * 6;
+                lastIndexLatCircles = lastIndexTopFan + ((numberOfLatitudeCircles - 1) * (dotsPerCircle - 1)) * 6;
             }
         }
 
@@ -151,12 +152,12 @@ namespace simtradraw
             if (Dphi == 180)
             {
                 lastIndexTopFan = dotsPerCircle + 1;
-                lastIndexLatCircles = ((numberOfLatitudeCircles - 1) * dotsPerCircle) * 6;
+                lastIndexLatCircles = lastIndexTopFan + ((numberOfLatitudeCircles - 1) * dotsPerCircle) * 6;
             }
             else
             {
                 lastIndexTopFan = dotsPerCircle;
-                lastIndexLatCircles = (numberOfLatitudeCircles - 1) * (dotsPerCircle - 1) * 6;
+                lastIndexLatCircles = lastIndexTopFan + (numberOfLatitudeCircles - 1) * (dotsPerCircle - 1) * 6;
             }
 
 
@@ -191,7 +192,7 @@ namespace simtradraw
                 theta2 = Dtheta;
                 // A fractional Dtheta still produces circles only at whole degrees, 1 ≤ t ≤
                 // Dtheta. Example: Dtheta 30.4 gives 30 circles.
-                numberOfLatitudeCircles = (int)Math.Round(Dtheta);
+                numberOfLatitudeCircles = (int)Math.Floor(Dtheta);
             }
 
             double thetastop = theta2;
@@ -233,12 +234,26 @@ namespace simtradraw
             if (Dphi == 180)
             {
                 lastIndexTopFan = dotsPerCircle + 1;
-                lastIndexLatCircles = ((numberOfLatitudeCircles - 1) * dotsPerCircle) * 6;
+                lastIndexLatCircles = lastIndexTopFan + ((numberOfLatitudeCircles - 1) * dotsPerCircle) * 6;
             }
             else
             {
                 lastIndexTopFan = dotsPerCircle;
-                lastIndexLatCircles = ((numberOfLatitudeCircles - 1) * (dotsPerCircle - 1)) * 6;
+                lastIndexLatCircles = lastIndexTopFan + ((numberOfLatitudeCircles - 1) * (dotsPerCircle - 1)) * 6;
+            }
+        }
+
+        private void calcIndexBounds()
+        {
+            if (Dphi == 180)
+            {
+                lastIndexTopFan = dotsPerCircle + 1;
+                lastIndexLatCircles = lastIndexTopFan + ((numberOfLatitudeCircles - 1) * dotsPerCircle) * 6;
+            }
+            else
+            {
+                lastIndexTopFan = dotsPerCircle;
+                lastIndexLatCircles = lastIndexTopFan + ((numberOfLatitudeCircles - 1) * (dotsPerCircle - 1)) * 6;
             }
         }
 
