@@ -105,6 +105,7 @@ namespace simtracalc.Tests
         [InlineData("gasElement Xx", "necessery input missing from input file: gasElement")]
         [InlineData("shapeChamber sphere", "During reading of the input file")]
         [InlineData("energyDistribution constant", "necessery input missing from input file: sputteredEnergy")]
+        [InlineData("maxIonEnergy 5", "The ion energy is too low to sputter")]
         public void Bad_input_is_refused_with_its_reason(string change, string reason)
         {
             Assert.False(Run(out _, out string log, change));
