@@ -320,6 +320,17 @@ namespace simtra_gui.Tests
         }
 
         [Fact]
+        public void Open_KeepsAnOutputFolderWithSpaces()
+        {
+            BuildModel();
+            string spaced = Path.Combine(dir, "my runs");
+            Directory.CreateDirectory(spaced);
+            Main.TboxOutputFolder.Text = spaced;
+            Open(Main.OpenToolStripMenuItem, SaveAs(Main.ToolStripButtonSaveFileAs, "spaced.sin"));
+            Assert.Equal(spaced, Main.TboxOutputFolder.Text);
+        }
+
+        [Fact]
         public void Open_FindsHydrogenBySymbol()
         {
             OpenChanged(lines => lines.Select(line => line.Replace("gasElement".PadRight(30) + "Ar", "gasElement".PadRight(30) + "H")));

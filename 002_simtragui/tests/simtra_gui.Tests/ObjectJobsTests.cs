@@ -304,6 +304,15 @@ namespace simtra_gui.Tests
             Gui.Leave(geometry.TBoxOuterP1);
             geometry.TBoxSurfName.Text = "plate";
             Gui.Leave(geometry.TBoxSurfName);
+            // The sphere, cut at a fractional polar angle, is drawn before it goes (a drawing error shows a window).
+            geometry.ListBoxSurfaces.SelectedIndex = 4;
+            geometry.TBoxOuterP2.Text = "30.6";
+            Gui.Leave(geometry.TBoxOuterP2);
+            using (new User())
+                Assert.True(Drawn(Child<FormGLObject>(designer)) > 0);
+            // The surface after the sphere, turned, is the one selected once the sphere goes.
+            geometry.ListBoxSurfaces.SelectedIndex = 5;
+            geometry.NUDtheta.Value = 30;
             geometry.ListBoxSurfaces.SelectedIndex = 4;
             geometry.ButtonDelSurf.PerformClick();
             geometry.TBoxObjectName.Text = "holder";
@@ -316,6 +325,7 @@ namespace simtra_gui.Tests
             Rectangle plate = (Rectangle)holder.getSurfaces[0];
             Assert.Equal(new object[] { "plate", 0.1, 90.0, 0.2 }, new object[] { plate.Name, plate.X, plate.Theta, plate.getdx });
             Assert.DoesNotContain(holder.getSurfaces, x => x is Sphere);
+            Assert.Equal(30.0, holder.getSurfaces[4].Theta, 9);
             Assert.Equal(8, UtilityMod.frmConfig.TreeView1.Nodes[0].Nodes.Count);
         }
 

@@ -284,6 +284,10 @@ namespace simtra_gui.Tests
             overview.TBoxTemp.Text = "350";
             overview.TBoxP.Text = "0.8";
             overview.TBoxNsim.Text = "5000";
+            // A count past the integer range is refused with a message; the source keeps 5000.
+            answered.Clear();
+            overview.TBoxNsim.Text = "1e10";
+            Assert.NotEmpty(answered);
             overview.CheckBoxSaveAllSurf.Checked = true;
             overview.CheckBoxSaveTrajectories.Checked = true;
             VacuumChamber chamber = UtilityMod.vacuumChamber;
