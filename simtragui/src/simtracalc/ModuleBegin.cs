@@ -216,8 +216,8 @@ namespace simtracalc
 						}
 
 						// Energy parameters and characteristics of the Thomson Distribution
-						double massRatio = (ModuleTrans.GasElData.naturalweight * (1.66053886e-27));
-						double massRatioTrans = (ModuleTrans.TransElData.naturalweight * 1.66053886e-27);
+						double massRatio = (ModuleTrans.GasElData.naturalweight * ModuleTrans.amu);
+						double massRatioTrans = (ModuleTrans.TransElData.naturalweight * ModuleTrans.amu);
 						// This is the maximum energy transfer factor 4*m1*m2/(m1+m2)^2. The atomic
 						// mass unit cancels out, and equal masses give exactly 1.
 						double Gamma = 4*(massRatioTrans*massRatio)/(Math.Pow((massRatioTrans+massRatio),2));

@@ -210,7 +210,7 @@ namespace simtracalc
             {
                 // define the magnetron histogram sizes
                 Hmag = new double[ModuleBegin.magnetron.vlakkenlijst.GetUpperBound(0) + 1][,,];
-                for (int j = 0, loopTo = ModuleBegin.magnetron.vlakkenlijst.GetUpperBound(0); j <= loopTo; j++)
+                for (int j = 0; j <= ModuleBegin.magnetron.vlakkenlijst.GetUpperBound(0); j++)
                 {
                     // only use histograms for regions where the depositions are saved
                     if (ModuleBegin.magnetron.vlakkenlijst[j].opslaanDepositie)
@@ -224,10 +224,10 @@ namespace simtracalc
 
             // define the extraVoorwerpen histograms
             Hextra = new double[moduleConfiguratie.N_extraVoorwerpen - 1 + 1][][,,];
-            for (int layersIndex = 0, loopTo1 = moduleConfiguratie.N_extraVoorwerpen - 1; layersIndex <= loopTo1; layersIndex++)
+            for (int layersIndex = 0; layersIndex <= moduleConfiguratie.N_extraVoorwerpen - 1; layersIndex++)
             {
                 Hextra[layersIndex] = new double[moduleConfiguratie.extraVoorwerpen[layersIndex].vlakkenlijst.GetUpperBound(0) + 1][,,];
-                for (int planesIndex = 0, loopTo2 = moduleConfiguratie.extraVoorwerpen[layersIndex].vlakkenlijst.GetUpperBound(0); planesIndex <= loopTo2; planesIndex++)
+                for (int planesIndex = 0; planesIndex <= moduleConfiguratie.extraVoorwerpen[layersIndex].vlakkenlijst.GetUpperBound(0); planesIndex++)
                 {
                     // only use histograms for regions where the depositions are saved
                     if (moduleConfiguratie.extraVoorwerpen[layersIndex].vlakkenlijst[planesIndex].opslaanDepositie)
@@ -301,7 +301,7 @@ namespace simtracalc
                 {
                     deeltjesGroepData = new double[moduleConfiguratie.aantalDetInGroep - 1 + 1][][][];
                     index_dGD = new int[moduleConfiguratie.aantalDetInGroep - 1 + 1];
-                    for (int det_index = 0, loopTo3 = moduleConfiguratie.aantalDetInGroep - 1; det_index <= loopTo3; det_index++)
+                    for (int det_index = 0; det_index <= moduleConfiguratie.aantalDetInGroep - 1; det_index++)
                     {
                         // Individual detector data gets about Nsim / 100 slots per detector. For
                         // example, Nsim = 100000 gives 1000 slots.
@@ -312,13 +312,13 @@ namespace simtracalc
                 Hdet = new double[moduleConfiguratie.aantalDetInGroep - 1 + 1][][,,];
 
                 // details: index group, index detector in group, N1, N2, dim 5
-                for (int det_index = 0, loopTo4 = moduleConfiguratie.aantalDetInGroep - 1; det_index <= loopTo4; det_index++)
+                for (int det_index = 0; det_index <= moduleConfiguratie.aantalDetInGroep - 1; det_index++)
                 {
                     // Group entries hold one-based detector numbers, hence the vIndex - 1 when
                     // indexing detectoren.
                     int vIndex = moduleConfiguratie.groepen[moduleConfiguratie.NrGroep][det_index];
                     Hdet[det_index] = new double[moduleConfiguratie.detectoren[vIndex - 1].vlakkenlijst.GetUpperBound(0) + 1][,,];
-                    for (int aktIndex = 0, loopTo5 = moduleConfiguratie.detectoren[vIndex - 1].vlakkenlijst.GetUpperBound(0); aktIndex <= loopTo5; aktIndex++)
+                    for (int aktIndex = 0; aktIndex <= moduleConfiguratie.detectoren[vIndex - 1].vlakkenlijst.GetUpperBound(0); aktIndex++)
                     {
                         if (moduleConfiguratie.detectoren[vIndex - 1].vlakkenlijst[aktIndex].opslaanDepositie)
                         {
@@ -356,8 +356,7 @@ namespace simtracalc
             string chamberdepdir = System.IO.Path.Combine(SIMTRAcalculation.outputpad, "depositionChamber");
             if (moduleConfiguratie.type_kamer == kamerType.cuboid | moduleConfiguratie.type_kamer == kamerType.cylinder | moduleConfiguratie.type_kamer == kamerType.planarmonitor)
             {
-                int loopTo = Information.UBound(Hcham, 1);
-                for (int i = 0; i <= loopTo; i++)
+                for (int i = 0; i <= Information.UBound(Hcham, 1); i++)
                 {
                     string chamberWallDir = System.IO.Path.Combine(chamberdepdir, chamberWallNames[i]);
                     if (saveDepCham[i])
@@ -368,9 +367,9 @@ namespace simtracalc
                         // make averaged deposition data
 
                         double[,,] Hgem = (double[,,])Hcham[i].Clone();
-                        for (int i_chamber = 0, loopTo1 = Information.UBound(Hgem, 1); i_chamber <= loopTo1; i_chamber++)
+                        for (int i_chamber = 0; i_chamber <= Information.UBound(Hgem, 1); i_chamber++)
                         {
-                            for (int j_chamber = 0, loopTo2 = Information.UBound(Hgem, 2); j_chamber <= loopTo2; j_chamber++)
+                            for (int j_chamber = 0; j_chamber <= Information.UBound(Hgem, 2); j_chamber++)
                             {
                                 // Channels 1 to 6 of a copy are turned from totals into
                                 // per-particle averages, while channel 0 keeps the count. Empty
@@ -435,7 +434,7 @@ namespace simtracalc
             string magdepdir = System.IO.Path.Combine(SIMTRAcalculation.outputpad, "depositionMagnetron");
             if (ModuleBegin.sourceType == 1 | ModuleBegin.sourceType == 2 | ModuleBegin.sourceType == 3)
             {
-                for (int magIndex = 0, loopTo1 = Information.UBound(Hmag, 1); magIndex <= loopTo1; magIndex++)
+                for (int magIndex = 0; magIndex <= Information.UBound(Hmag, 1); magIndex++)
                 {
                     string magSurfaceDir = System.IO.Path.Combine(magdepdir, ModuleBegin.magnetron.vlakkenlijst[magIndex].Name);
                     if (ModuleBegin.magnetron.vlakkenlijst[magIndex].opslaanDepositie)
@@ -447,9 +446,9 @@ namespace simtracalc
 
                         // make averaged deposition data, in a copy as for the chamber walls
                         double[,,] Hgem = (double[,,])Hmag[magIndex].Clone();
-                        for (int i_mag = 0, loopTo2 = Information.UBound(Hgem, 1); i_mag <= loopTo2; i_mag++)
+                        for (int i_mag = 0; i_mag <= Information.UBound(Hgem, 1); i_mag++)
                         {
-                            for (int j_mag = 0, loopTo3 = Information.UBound(Hgem, 2); j_mag <= loopTo3; j_mag++)
+                            for (int j_mag = 0; j_mag <= Information.UBound(Hgem, 2); j_mag++)
                             {
                                 if (Hgem[i_mag, j_mag, 0] != 0d)
                                 {
@@ -530,11 +529,11 @@ namespace simtracalc
                 double[,,] dichtheid = (double[,,])dichtheidSputter.Clone();
                 double[,,] vx = (double[,,])vsdrift_x.Clone(), vy = (double[,,])vsdrift_y.Clone(), vz = (double[,,])vsdrift_z.Clone();
                 double[,,] Ex = (double[,,])Eave_x.Clone(), Ey = (double[,,])Eave_y.Clone(), Ez = (double[,,])Eave_z.Clone();
-                for (int icell = 0, loopTo = Ncel_x - 1; icell <= loopTo; icell++)
+                for (int icell = 0; icell <= Ncel_x - 1; icell++)
                 {
-                    for (int jcell = 0, loopTo1 = Ncel_y - 1; jcell <= loopTo1; jcell++)
+                    for (int jcell = 0; jcell <= Ncel_y - 1; jcell++)
                     {
-                        for (int kcell = 0, loopTo2 = Ncel_z - 1; kcell <= loopTo2; kcell++)
+                        for (int kcell = 0; kcell <= Ncel_z - 1; kcell++)
                         {
                             // A cell with no residence time has no average, so its fields are
                             // written as 0 rather than dividing 0 by 0.
@@ -598,14 +597,14 @@ namespace simtracalc
             {
                 if (!MyProject.Computer.FileSystem.DirectoryExists(extradepdir))
                     MyProject.Computer.FileSystem.CreateDirectory(extradepdir);
-                for (int layersIndex = 0, loopTo5 = Information.UBound(Hextra, 1); layersIndex <= loopTo5; layersIndex++)
+                for (int layersIndex = 0; layersIndex <= Information.UBound(Hextra, 1); layersIndex++)
                 {
                     string extraObjectDir = System.IO.Path.Combine(extradepdir, moduleConfiguratie.extraVoorwerpen[layersIndex].name);
                     // Object and plane folders are created even for planes that save nothing, so
                     // the folder tree always mirrors the configuration.
                     if (!MyProject.Computer.FileSystem.DirectoryExists(extraObjectDir))
                         MyProject.Computer.FileSystem.CreateDirectory(extraObjectDir);
-                    for (int plansIndex = 0, loopTo6 = Information.UBound(Hextra[layersIndex], 1); plansIndex <= loopTo6; plansIndex++)
+                    for (int plansIndex = 0; plansIndex <= Information.UBound(Hextra[layersIndex], 1); plansIndex++)
                     {
                         string extraObjectPlaneDir = System.IO.Path.Combine(extraObjectDir, moduleConfiguratie.extraVoorwerpen[layersIndex].vlakkenlijst[plansIndex].Name);
                         if (!MyProject.Computer.FileSystem.DirectoryExists(extraObjectPlaneDir))
@@ -613,9 +612,9 @@ namespace simtracalc
                         if (moduleConfiguratie.extraVoorwerpen[layersIndex].vlakkenlijst[plansIndex].opslaanDepositie)
                         {
                             double[,,] Hgem = (double[,,])Hextra[layersIndex][plansIndex].Clone();
-                            for (int iLocalHit = 0, loopTo7 = Information.UBound(Hgem, 1); iLocalHit <= loopTo7; iLocalHit++)
+                            for (int iLocalHit = 0; iLocalHit <= Information.UBound(Hgem, 1); iLocalHit++)
                             {
-                                for (int jLocalHit = 0, loopTo8 = Information.UBound(Hgem, 2); jLocalHit <= loopTo8; jLocalHit++)
+                                for (int jLocalHit = 0; jLocalHit <= Information.UBound(Hgem, 2); jLocalHit++)
                                 {
                                     if (Hgem[iLocalHit, jLocalHit, 0] != 0d)
                                     {
@@ -670,15 +669,13 @@ namespace simtracalc
 
             // write angular distribution
             int Ni_total = 0;
-            int loopTo9 = Ni_ksi - 1;
-            for (int it = 0; it <= loopTo9; it++)
+            for (int it = 0; it <= Ni_ksi - 1; it++)
             {
                 Ni_total = Ni_total + Hi_ksi[it];
             }
 
             var Hi_ksi_fraction = new double[Ni_ksi - 1 + 1, 1 + 1];
-            int loopTo10 = Ni_ksi - 1;
-            for (int it = 0; it <= loopTo10; it++)
+            for (int it = 0; it <= Ni_ksi - 1; it++)
             {
                 // 100 equal bins of the initial value ksi over [0,1]. Column 0 is the bin centre,
                 // for example bin 53 gives 0.535. Column 1 is count / total × 100, a density that
@@ -693,22 +690,19 @@ namespace simtracalc
 
             var Ihigh = new double[Ni_E + 1];
             Ni_total = 0;
-            int loopTo11 = Ni_E - 1;
-            for (int it = 0; it <= loopTo11; it++)
+            for (int it = 0; it <= Ni_E - 1; it++)
             {
                 Ni_total = Ni_total + Hi_E[it];
             }
 
-            int loopTo12 = Ni_E;
-            for (int it = 0; it <= loopTo12; it++)
+            for (int it = 0; it <= Ni_E; it++)
             {
                 // calculate energy histogram bins
                 Ihigh[it] = Math.Pow(10, log10Ei_min + it * (log10Ei_max - log10Ei_min) / Ni_E);
             }
 
             Hi_ksi_fraction = new double[Ni_E - 1 + 1, 1 + 1];
-            int loopTo13 = Ni_E - 1;
-            for (int it = 0; it <= loopTo13; it++)
+            for (int it = 0; it <= Ni_E - 1; it++)
             {
                 // Column 0 is the linear midpoint of the bin edges. Column 1 divides the count by
                 // the total and by the bin width in eV, giving f(E) in 1/eV whose sum over the
@@ -734,7 +728,7 @@ namespace simtracalc
             // in the same order as the counter.
             if (ModuleBegin.sourceType > 0)
             {
-                for (int i = 0, loopTo16 = ModuleBegin.magnetron.vlakkenlijst.GetUpperBound(0); i <= loopTo16; i++)
+                for (int i = 0; i <= ModuleBegin.magnetron.vlakkenlijst.GetUpperBound(0); i++)
                 {
                     allSurfaces.Append(ModuleBegin.magnetron.vlakkenlijst[i].naarstring());
                     if (ModuleBegin.magnetron.vlakkenlijst[i].opslaanDepositie)
@@ -761,11 +755,9 @@ namespace simtracalc
                 }
             }
 
-            int loopTo14 = moduleConfiguratie.N_extraVoorwerpen - 1;
-            for (int i = 0; i <= loopTo14; i++)
+            for (int i = 0; i <= moduleConfiguratie.N_extraVoorwerpen - 1; i++)
             {
-                int loopTo15 = moduleConfiguratie.extraVoorwerpen[i].vlakkenlijst.GetUpperBound(0);
-                for (int j = 0; j <= loopTo15; j++)
+                for (int j = 0; j <= moduleConfiguratie.extraVoorwerpen[i].vlakkenlijst.GetUpperBound(0); j++)
                 {
                     allSurfaces.Append(moduleConfiguratie.extraVoorwerpen[i].vlakkenlijst[j].naarstring());
                     if (moduleConfiguratie.extraVoorwerpen[i].vlakkenlijst[j].opslaanDepositie)
@@ -1070,7 +1062,7 @@ namespace simtracalc
             if (!append)
                 bestandstream.Write(firstline + "\r\n");
             int len = data.Count;
-            for (int iter = 1, loopTo = len; iter <= loopTo; iter++)
+            for (int iter = 1; iter <= len; iter++)
             {
                 var row = (double[])data[iter];
                 int numCols = row.Length - 1;
@@ -1185,19 +1177,15 @@ namespace simtracalc
             using (var bestandstream = MyProject.Computer.FileSystem.OpenTextFileWriter(path, false, chdata))
             {
                 bestandstream.WriteLine(Conversions.ToString(N1 + 1) + "\t" + Conversions.ToString(N2 + 1) + "\t" + Conversions.ToString(N3 + 1));
-                int loopTo = N1;
-                for (int i1 = 0; i1 <= loopTo; i1++)
+                for (int i1 = 0; i1 <= N1; i1++)
                 {
-                    int loopTo1 = N2 - 1;
-                    for (int i2 = 0; i2 <= loopTo1; i2++)
+                    for (int i2 = 0; i2 <= N2 - 1; i2++)
                     {
-                        int loopTo2 = N3;
-                        for (int i3 = 0; i3 <= loopTo2; i3++)
+                        for (int i3 = 0; i3 <= N3; i3++)
                             bestandstream.Write(Conversions.ToString(data[i1, i2, i3]) + delim);
                     }
 
-                    int loopTo3 = N3 - 1;
-                    for (int i3 = 0; i3 <= loopTo3; i3++)
+                    for (int i3 = 0; i3 <= N3 - 1; i3++)
                         bestandstream.Write(Conversions.ToString(data[i1, N2, i3]) + delim);
                     bestandstream.Write(data[i1, N2, N3]);
                     bestandstream.Write("\r\n");
@@ -1217,19 +1205,15 @@ namespace simtracalc
             using (var bestandstream = MyProject.Computer.FileSystem.OpenTextFileWriter(path, false, chdata))
             {
                 bestandstream.WriteLine(Conversions.ToString(N1 + 1) + "\t" + Conversions.ToString(N2 + 1) + "\t" + Conversions.ToString(N3 + 1));
-                int loopTo = N1;
-                for (int i1 = 0; i1 <= loopTo; i1++)
+                for (int i1 = 0; i1 <= N1; i1++)
                 {
-                    int loopTo1 = N2 - 1;
-                    for (int i2 = 0; i2 <= loopTo1; i2++)
+                    for (int i2 = 0; i2 <= N2 - 1; i2++)
                     {
-                        int loopTo2 = N3;
-                        for (int i3 = 0; i3 <= loopTo2; i3++)
+                        for (int i3 = 0; i3 <= N3; i3++)
                             bestandstream.Write(Conversions.ToString(data[i1, i2, i3]) + delim);
                     }
 
-                    int loopTo3 = N3 - 1;
-                    for (int i3 = 0; i3 <= loopTo3; i3++)
+                    for (int i3 = 0; i3 <= N3 - 1; i3++)
                         bestandstream.Write(Conversions.ToString(data[i1, N2, i3]) + delim);
                     bestandstream.Write(data[i1, N2, N3]);
                     bestandstream.Write("\r\n");
@@ -1244,8 +1228,7 @@ namespace simtracalc
             M_banen = index_banen - 1;
             using (var bestandstream = MyProject.Computer.FileSystem.OpenTextFileWriter(bestand, append, utf8nobom))
             {
-                int loopTo = M_banen;
-                for (int i = 0; i <= loopTo; i++)
+                for (int i = 0; i <= M_banen; i++)
                 {
                     // The upper bound minus 1 equals the number of collisions, because the stored
                     // trajectory has a start slot and an end slot around them.
@@ -1258,7 +1241,7 @@ namespace simtracalc
                     int vlak_eind = vlaknum + 1;
                     for (int vlak = 1; vlak <= vlak_eind; vlak++)
                     {
-                        for (int k = 0, loopTo1 = 3; k <= loopTo1; k++)
+                        for (int k = 0; k <= 3; k++)
                             bestandstream.Write(Conversions.ToString(banen[i][vlak][k]) + "\t");
                         bestandstream.Write("\r\n");
                     }

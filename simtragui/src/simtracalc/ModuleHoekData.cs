@@ -60,8 +60,7 @@ namespace simtracalc
             int i, j;
             // Each pair of neighbouring entries is one boundary crossing. A single entry means no
             // crossing.
-            var loopTo = Information.UBound(f_schillen, 1) - 1;
-            for (i = 0; i <= loopTo; i++)
+            for (i = 0; i <= Information.UBound(f_schillen, 1) - 1; i++)
             {
                 var f_schil = Math.Min(f_schillen[i], f_schillen[i + 1]);
                 // The boundary between shells f_schil and f_schil+1 is the outer radius of
@@ -110,16 +109,14 @@ namespace simtracalc
             {
                 lengte = checked(i1 - i0);
                 geefschillen = new int[checked(lengte + 1)];
-                var loopTo = lengte;
-                for (i = 0; i <= loopTo; i++)
+                for (i = 0; i <= lengte; i++)
                     geefschillen[i] = checked(i0 + i);
             }
             else if (s <= -d)
             {
                 lengte = checked(i0 - i1);
                 geefschillen = new int[checked(lengte + 1)];
-                var loopTo1 = lengte;
-                for (i = 0; i <= loopTo1; i++)
+                for (i = 0; i <= lengte; i++)
                     geefschillen[i] = checked(i0 - i);
             }
             else // Er is een hoek

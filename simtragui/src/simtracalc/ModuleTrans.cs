@@ -168,35 +168,30 @@ namespace simtracalc
             kolom_vg = new double[N_vg+1];
             kolom_vRave = new double[M_vs+1];
             tabelSnelheid = new double[M_vs+1, N_vg+1];
-            int num4 = N_vg;
-            for (int i = 0; i <= num4; i++)
+            for (int i = 0; i <= N_vg; i++)
             {
                 // Gas speed grid values follow the two count fields on the header line.
                 kolom_vg[i] = Conversions.ToDouble(sr2[i + 2]);
             }
-            int num5 = M_vs;
-            for (int i = 0; i <= num5; i++)
+            for (int i = 0; i <= M_vs; i++)
             {
                 // Data rows start at the second line; each holds v_s, mean relative speed, then
                 // the cumulative probabilities per v_g.
                 sr2 = sr1[i + 1].Split(x, StringSplitOptions.RemoveEmptyEntries);
                 kolom_vs[i] = Conversions.ToDouble(sr2[0]);
                 kolom_vRave[i] = Conversions.ToDouble(sr2[1]);
-                int num6 = N_vg;
-                for (int j = 0; j <= num6; j++)
+                for (int j = 0; j <= N_vg; j++)
                 {
                     tabelSnelheid[i, j] = Conversions.ToDouble(sr2[j + 2]);
                 }
             }
-            int num8 = M_vs;
-            for (int i = 0; i <= num8; i++)
+            for (int i = 0; i <= M_vs; i++)
             {
                 // Table speeds are in units of v_p and are converted to m/s here.
                 kolom_vs[i] = v_p * kolom_vs[i];
                 kolom_vRave[i] = v_p * kolom_vRave[i];
             }
-            int num9 = N_vg;
-            for (int i = 0; i <= num9; i++)
+            for (int i = 0; i <= N_vg; i++)
             {
                 kolom_vg[i] = v_p * kolom_vg[i];
             }
@@ -213,7 +208,7 @@ namespace simtracalc
             r_s = TransElData.radius * Math.Pow(10.0, -10.0);
             r_g = GasElData.radius * Math.Pow(10.0, -10.0);
             // Mean free path 1/(pi (r_s+r_g)^2 n sqrt(1+m_s/m_g)).
-            lambda_diff = Math.Pow((3.1415926535897931 * Math.Pow(r_s + r_g, 2.0)) * dichtheid_gas * Math.Pow(1 + m_s / m_g, 0.5), -1);
+            lambda_diff = Math.Pow((Math.PI * Math.Pow(r_s + r_g, 2.0)) * dichtheid_gas * Math.Pow(1 + m_s / m_g, 0.5), -1);
         }
 
         public static void Transport()
@@ -265,7 +260,7 @@ namespace simtracalc
                 double pmax = Math.Pow(10.0, -10.0) * interpoleer(kolomLogEcom[index_Ecom], kolomLogEcom[index_Ecom + 1], kolomPmax[index_Ecom], kolomPmax[index_Ecom + 1], logEcom);
                 // Free path drawn from an exponential with mean 1/(n pi pmax^2); genrand_real2
                 // never returns 1, so the log is finite.
-                moduleConfiguratie.grenzen(-1 / (dichtheid_gas * 3.1415926535897931 * Math.Pow(pmax, 2.0)) * Math.Log(rand.genrand_real2()));
+                moduleConfiguratie.grenzen(-1 / (dichtheid_gas * Math.PI * Math.Pow(pmax, 2.0)) * Math.Log(rand.genrand_real2()));
                 if (binnenKamer)
                 {
                     collisionI(theta_com, logEcom, index_Ecom, theta_lab, phi_lab);
@@ -320,7 +315,7 @@ namespace simtracalc
                     int index_Ecom = (int)Math.Round(Math.Floor((logEcom - logEcom_onder) * N_Ecom_decade));
                     // de waarde wordt genomen ZONDER interpoleren naar v.
                     pmax_com = Math.Pow(10.0, -10.0) * kolomPmax[index_Ecom];
-                    double sigma = 3.1415926535897931 * Math.Pow(pmax_com, 2.0);
+                    double sigma = Math.PI * Math.Pow(pmax_com, 2.0);
                     // Mean path in the lab frame: v_s / (sigma n <v_R>), converting the collision
                     // rate to a distance.
                     l = v_s / (sigma * dichtheid_gas * v_Rave);
@@ -591,8 +586,7 @@ namespace simtracalc
                 kolomLogEcom = new double[(M_tabel) + 1];
                 kolomPmax = new double[(M_tabel) + 1];
 
-                int num10 = M_tabel;
-                for (int i = 0; i <= num10; i++)
+                for (int i = 0; i <= M_tabel; i++)
                 {
                     // Collection is one-based, hence i + 1.
                     string[] reading = (string[])tabelInGeheugen[i + 1]; // Start with first row
@@ -600,8 +594,7 @@ namespace simtracalc
                     // interpolation variable.
                     kolomLogEcom[i] = Math.Log10(Conversions.ToDouble(reading[0]));
                     kolomPmax[i] = Conversions.ToDouble(reading[1]);
-                    int num12 = N_p;
-                    for (int j = 0; j <= num12; j++)
+                    for (int j = 0; j <= N_p; j++)
                     {
                         tabel[i, j] = Conversions.ToDouble(reading[j + 2]);
                     }
@@ -644,9 +637,8 @@ namespace simtracalc
                 // Universal tables are in reduced units, so energies are shifted by log10(e^2 Z_s
                 // Z_g / a) and pmax is scaled by a.
                 double a = bepaal_screeninglength(screeningFunctie, Z_s, Z_g);
-                double rho = Math.Log10(eKwadraat * Z_s * Z_g / Convert.ToDouble(a));
-                int num4 = M_tabelTheta;
-                for (int i = 0; i <= num4; i++)
+                double rho = Math.Log10(eKwadraat * Z_s * Z_g / a);
+                for (int i = 0; i <= M_tabelTheta; i++)
                 {
                     kolomLogEcom[i] = kolomLogEcom[i] + rho;
                     kolomPmax[i] = kolomPmax[i] * a;

@@ -23,8 +23,7 @@ namespace simtracalc
             // lines vanish and every data line is one array entry; the first two entries are
             // skipped as headers.
             string[] sr1 = global::simtracalc.My.Resources.Resources.TableEl.Split(Conversions.ToCharArrayRankOne("\r\n"), StringSplitOptions.RemoveEmptyEntries);
-            int num2 = Nel - 1;
-            for (int i = 0; i <= num2; i++)
+            for (int i = 0; i <= Nel - 1; i++)
             {
                 // Columns are whitespace separated; a row with fewer than 13 fields throws
                 // IndexOutOfRangeException.

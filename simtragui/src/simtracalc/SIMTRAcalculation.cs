@@ -175,8 +175,7 @@ namespace simtracalc
                     // detector number j + 1, so detector numbers are 1-based while group indices
                     // are 0-based.
                     moduleConfiguratie.groepen = new int[moduleConfiguratie.aantalDetectoren - 1 + 1][];
-                    int loopTo = moduleConfiguratie.aantalDetectoren - 1;
-                    for (int j = 0; j <= loopTo; j++)
+                    for (int j = 0; j <= moduleConfiguratie.aantalDetectoren - 1; j++)
                     {
                         moduleConfiguratie.groepen[j] = new int[] { j + 1 };
                     }
@@ -214,8 +213,7 @@ namespace simtracalc
             sw.Start();
 
             int t;
-            var loopTo1 = numberOfGroups - 1;
-            for (int groepNr = 0; groepNr <= loopTo1; groepNr++)
+            for (int groepNr = 0; groepNr <= numberOfGroups - 1; groepNr++)
             {
                 if (runsAsync)
                 {
@@ -242,8 +240,7 @@ namespace simtracalc
                 ModuleTrans.rand = new Meisui.Random.MersenneTwister(ModuleTrans.seed);
 
                 // This is the core of the program that simulates each individual particle
-                int loopTo2 = ModuleBegin.Nsim - 1;
-                for (int deeltjeNr = 0; deeltjeNr <= loopTo2; deeltjeNr++)
+                for (int deeltjeNr = 0; deeltjeNr <= ModuleBegin.Nsim - 1; deeltjeNr++)
                 {
                     if (runsAsync && worker.CancellationPending)
                     {
@@ -389,8 +386,7 @@ namespace simtracalc
                 // follows: the ids, then the message.
                 if (ModuleData.M_errorDeeltjes > -1)
                 {
-                    int loopTo3 = ModuleData.M_errorDeeltjes;
-                    for (int k = 0; k <= loopTo3; k++)
+                    for (int k = 0; k <= ModuleData.M_errorDeeltjes; k++)
                     {
                         outfile.WriteLine(Conversions.ToString(ModuleData.errorDeeltjes[k][0]) + "\t" + Conversions.ToString(ModuleData.errorDeeltjes[k][1]) + "\t" + Conversions.ToString(ModuleData.errorDeeltjes[k][2]));
                         outfile.WriteLine(ModuleData.errorBoodschappen[k]);
@@ -673,8 +669,7 @@ namespace simtracalc
                                                 break;
                                         }
 
-                                        int loopTo3 = Information.UBound(values, 1);
-                                        for (int i = 1; i <= loopTo3; i++)
+                                        for (int i = 1; i <= Information.UBound(values, 1); i++)
                                             ModuleData.saveDepCham[Conversions.ToInteger(values[i]) - 1] = true;
                                         break;
                                     }
@@ -947,8 +942,7 @@ namespace simtracalc
                                 case "c_i":
                                     {
                                         ModuleBegin.c_cos = new double[6];
-                                        int loopTo1 = Information.UBound(values, 1);
-                                        for (int i = 1; i <= loopTo1; i++)
+                                        for (int i = 1; i <= Information.UBound(values, 1); i++)
                                             ModuleBegin.c_cos[i - 1] = Conversions.ToDouble(values[i]);
                                         inputFields.Add("c_i");
                                         break;
@@ -1183,8 +1177,7 @@ namespace simtracalc
                 // Every missing required field is logged before returning, so the user sees the
                 // whole list at once. The list grows while reading, depending on the options
                 // chosen, so the check can only run after the whole file is read.
-                int loopTo6 = requiredFields.Count;
-                for (int i = 1; i <= loopTo6; i++)
+                for (int i = 1; i <= requiredFields.Count; i++)
                 {
                     if (!inputFields.Contains(requiredFields[i - 1]))
                     {
@@ -1334,8 +1327,7 @@ namespace simtracalc
                             values = readfields(sr);
                             // The parameter array takes as many numbers as the line holds.
                             vlakPar.param = new double[Information.UBound(values, 1) + 1];
-                            int loopTo = Information.UBound(values, 1);
-                            for (int j = 0; j <= loopTo; j++)
+                            for (int j = 0; j <= Information.UBound(values, 1); j++)
                             {
                                 vlakPar.param[j] = Conversions.ToDouble(values[j]);
                             }

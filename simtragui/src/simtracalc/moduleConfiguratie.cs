@@ -1822,7 +1822,7 @@ namespace simtracalc
                 this.x = x;
                 this.y = y;
                 this.z = z;
-                double[,] T = moduleConfiguratie.Maak_T(phi / 180.0 * 3.1415926535897931, theta / 180.0 * 3.1415926535897931, psi / 180.0 * 3.1415926535897931);
+                double[,] T = moduleConfiguratie.Maak_T(phi / 180.0 * Math.PI, theta / 180.0 * Math.PI, psi / 180.0 * Math.PI);
                 int k = 0;
                 do
                 {
@@ -2299,9 +2299,9 @@ namespace simtracalc
                         delta_rho1 = p1;
                         // A sector keeps points whose polar angle from the a axis is within plus
                         // or minus this angle. 180 degrees gives a full disc.
-                        theta_schijf1 = p2 / 180.0 * 3.1415926535897931;
-                        costheta_schijf1 = Math.Cos(p2 / 180.0 * 3.1415926535897931);
-                        sintheta_schijf1 = Math.Sin(p2 / 180.0 * 3.1415926535897931);
+                        theta_schijf1 = p2 / 180.0 * Math.PI;
+                        costheta_schijf1 = Math.Cos(p2 / 180.0 * Math.PI);
+                        sintheta_schijf1 = Math.Sin(p2 / 180.0 * Math.PI);
                         break;
                 }
                 switch (type2)
@@ -2312,9 +2312,9 @@ namespace simtracalc
                         break;
                     case 2:
                         delta_rho2 = p3;
-                        theta_schijf2 = p4 / 180.0 * 3.1415926535897931;
-                        costheta_schijf2 = Math.Cos(p4 / 180.0 * 3.1415926535897931);
-                        sintheta_schijf2 = Math.Sin(p4 / 180.0 * 3.1415926535897931);
+                        theta_schijf2 = p4 / 180.0 * Math.PI;
+                        costheta_schijf2 = Math.Cos(p4 / 180.0 * Math.PI);
+                        sintheta_schijf2 = Math.Sin(p4 / 180.0 * Math.PI);
                         break;
                 }
                 SaveDep = saveDep;
@@ -2694,8 +2694,8 @@ namespace simtracalc
                 y = r1[1] - h1 * c[1];
                 z = r1[2] - h1 * c[2];
                 // Half-angle of the piece around the a axis. 180 degrees gives the full ring.
-                theta_kegel = delta_theta / 180.0 * 3.1415926535897931;
-                costheta_kegel = Math.Cos(delta_theta / 180.0 * 3.1415926535897931);
+                theta_kegel = delta_theta / 180.0 * Math.PI;
+                costheta_kegel = Math.Cos(delta_theta / 180.0 * Math.PI);
                 SaveDep = saveDep;
                 this.N1 = N1;
                 this.N2 = N2;
@@ -2811,7 +2811,7 @@ namespace simtracalc
             /// </summary>
             public override double s2u(double theta)
             {
-                return theta / 180.0 * 3.1415926535897931;
+                return theta / 180.0 * Math.PI;
             }
             public override double t2v(double r_c)
             {
@@ -2939,8 +2939,8 @@ namespace simtracalc
                     (r3[2] - r1[2]) / rho_cil
                 };
                 b = moduleConfiguratie.cross(c, a);
-                theta_cil = delta_theta / 180.0 * 3.1415926535897931;
-                costheta_cil = Math.Cos(delta_theta / 180.0 * 3.1415926535897931);
+                theta_cil = delta_theta / 180.0 * Math.PI;
+                costheta_cil = Math.Cos(delta_theta / 180.0 * Math.PI);
                 SaveDep = saveDep;
                 this.N1 = N1;
                 this.N2 = N2;
@@ -3065,7 +3065,7 @@ namespace simtracalc
             }
             public override double s2u(double theta)
             {
-                return theta / 180.0 * 3.1415926535897931;
+                return theta / 180.0 * Math.PI;
             }
             public override double t2v(double r_c)
             {
@@ -3204,11 +3204,11 @@ namespace simtracalc
                     (r3[2] - r1[2]) / lengteA
                 };
                 b = moduleConfiguratie.cross(c, a);
-                theta_sfeer = delta_theta / 180.0 * 3.1415926535897931;
-                costheta_sfeer = Math.Cos(delta_theta / 180.0 * 3.1415926535897931);
-                phi_sfeer = delta_phi / 180.0 * 3.1415926535897931;
-                cosphi_sfeer = Math.Cos(delta_phi / 180.0 * 3.1415926535897931);
-                sinphi_sfeer = Math.Sin(delta_phi / 180.0 * 3.1415926535897931);
+                theta_sfeer = delta_theta / 180.0 * Math.PI;
+                costheta_sfeer = Math.Cos(delta_theta / 180.0 * Math.PI);
+                phi_sfeer = delta_phi / 180.0 * Math.PI;
+                cosphi_sfeer = Math.Cos(delta_phi / 180.0 * Math.PI);
+                sinphi_sfeer = Math.Sin(delta_phi / 180.0 * Math.PI);
                 SaveDep = saveDep;
                 this.N1 = N1;
                 this.N2 = N2;
@@ -3318,11 +3318,11 @@ namespace simtracalc
             /// </summary>
             public override double s2u(double theta)
             {
-                return Math.Cos(theta / 180.0 * 3.1415926535897931);
+                return Math.Cos(theta / 180.0 * Math.PI);
             }
             public override double t2v(double phi)
             {
-                return phi / 180.0 * 3.1415926535897931;
+                return phi / 180.0 * Math.PI;
             }
             public override double u2s(double ksi)
             {
