@@ -275,17 +275,17 @@ namespace simtra_gui
                     // The offset from target to camera is turned about the chosen up axis for
                     // left/right, then about the axis perpendicular to up and the view direction
                     // for up/down, so the camera orbits the target at a fixed distance.
-                    cam.position = cam.target + Vector3d.Transform( (Vector3d) (cam.position - cam.target),  Matrix4d.CreateRotationX(-dx) *  //left/right
+                    cam.position = cam.target + Vector3d.Transform( cam.position - cam.target,  Matrix4d.CreateRotationX(-dx) *  //left/right
                         Matrix4d.CreateFromAxisAngle((Vector3d) Vector3.Cross(Vector3.UnitX, (Vector3) (cam.target - cam.position)), dy )); //up/down
                 }
                 else if (cameraDirection == Vector3d.UnitY)
                 {
-                    cam.position = cam.target + Vector3d.Transform((Vector3d)(cam.position - cam.target), Matrix4d.CreateRotationY(-dx) *  //left/right
+                    cam.position = cam.target + Vector3d.Transform(cam.position - cam.target, Matrix4d.CreateRotationY(-dx) *  //left/right
                         Matrix4d.CreateFromAxisAngle((Vector3d)Vector3.Cross(Vector3.UnitY, (Vector3)(cam.target - cam.position)), dy)); //up/down
                 }
                 else if (cameraDirection == Vector3d.UnitZ)
                 {
-                    cam.position = cam.target + Vector3d.Transform( (Vector3d) (cam.position - cam.target),  Matrix4d.CreateRotationZ(-dx) *  //left/right
+                    cam.position = cam.target + Vector3d.Transform( cam.position - cam.target,  Matrix4d.CreateRotationZ(-dx) *  //left/right
                         Matrix4d.CreateFromAxisAngle((Vector3d) Vector3.Cross(Vector3.UnitZ, (Vector3) (cam.target - cam.position)), dy)); //up/down
                 }
 
@@ -442,8 +442,8 @@ namespace simtra_gui
                 GL.Begin(PrimitiveType.LineLoop);
                 // The yellow line runs from one side of the anchor to the other and is twice the
                 // length of the axis vector.
-                GL.Vertex3(mov.anchor + (Vector3d)mov.axis);
-                GL.Vertex3(mov.anchor - (Vector3d)mov.axis);
+                GL.Vertex3(mov.anchor + mov.axis);
+                GL.Vertex3(mov.anchor - mov.axis);
                 GL.End();
             }
         }

@@ -162,14 +162,12 @@ namespace simtra_gui
                     // three fields fill C0..C2 and the next loop zeroes C3..C5. A row of more than
                     // six fields makes Tboxes[i] throw, which the catch below reports as an
                     // unreadable file.
-                    int loopTo = Information.UBound(currentRow, 1);
-                    for (i = 0; i <= loopTo; i++)
+                    for (i = 0; i <= Information.UBound(currentRow, 1); i++)
                         Tboxes[i].Text = currentRow[i];
                     // Starts the zero-fill right after the last field read; when all six were
                     // given this is 6 and the loop does not run.
                     i = Information.UBound(currentRow, 1) + 1;
-                    int loopTo1 = 5;
-                    for (; i <= loopTo1; i++)
+                    for (; i <= 5; i++)
                         Tboxes[i].Text = "0";
                 }
             }

@@ -227,9 +227,8 @@ namespace simtra_gui
         /// </summary>
         private void ContinuousToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            int num1 = movementID;
-            movementID = checked(num1 + 1);
-            string name = "M".ToString() + Conversions.ToString(movementID) + ": rotation";
+            movementID = checked(movementID + 1);
+            string name = "M" + Conversions.ToString(movementID) + ": rotation";
             Rotation rotation = new Rotation(name, movementID);
             UtilityMod.listOfMovements.Add((Movement)rotation);
             this.UpdateLBoxMovements();
@@ -241,9 +240,8 @@ namespace simtra_gui
 
         private void DiscreteToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            int num1 = movementID;
-            movementID = checked(num1 + 1);
-            string name = "M".ToString() + Conversions.ToString(movementID) + ": disc. rot.";
+            movementID = checked(movementID + 1);
+            string name = "M" + Conversions.ToString(movementID) + ": disc. rot.";
             // A discrete rotation is built with the first movement in the global list as a
             // reference. This requires at least one movement to exist already, otherwise indexing
             // [0] throws.
@@ -256,9 +254,8 @@ namespace simtra_gui
 
         private void TranslationToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            int num1 = movementID;
-            movementID = checked(num1 + 1);
-            string name = "M".ToString() + Conversions.ToString(movementID) + ": translation";
+            movementID = checked(movementID + 1);
+            string name = "M" + Conversions.ToString(movementID) + ": translation";
             Translation translation = new Translation(name, movementID);
             UtilityMod.listOfMovements.Add((Movement)translation);
             this.UpdateLBoxMovements();
@@ -927,9 +924,7 @@ namespace simtra_gui
             int index1 = 0;
             while (true)
             {
-                int index2 = index1;
-                int num2 = num1;
-                if (index2 <= num2)
+                if (index1 <= num1)
                 {
                     this.CLBoxAppliesToObjects.SetItemChecked(index1, false);
                     checked { ++index1; }
@@ -1119,10 +1114,10 @@ namespace simtra_gui
             }
             // Backup arrays for each object's Theta, Phi, Psi and Position, one slot per entry in
             // simtraObjectList.
-            double[] numArray1 = new double[checked(simtraObjectList.Count - 1 + 1)];
-            double[] numArray2 = new double[checked(simtraObjectList.Count - 1 + 1)];
-            double[] numArray3 = new double[checked(simtraObjectList.Count - 1 + 1)];
-            Vector3d[] vector3dArray = new Vector3d[checked(simtraObjectList.Count - 1 + 1)];
+            double[] numArray1 = new double[simtraObjectList.Count];
+            double[] numArray2 = new double[simtraObjectList.Count];
+            double[] numArray3 = new double[simtraObjectList.Count];
+            Vector3d[] vector3dArray = new Vector3d[simtraObjectList.Count];
             int numberOfSteps = this.numberOfSteps;
             // Movements accumulate their delta across iterations, so step i's file shows the pose
             // after i increments, not after one.
@@ -1206,8 +1201,7 @@ namespace simtra_gui
                     int num3 = (int)Interaction.MsgBox((object)"Simulation input file could not be saved. Check log.", MsgBoxStyle.OkOnly, (object)null);
                     UtilityMod.ShowErrors(UtilityMod.log);
                 }
-                int num4 = checked(simtraObjectList.Count - 1);
-                for (int index2 = 0; index2 <= num4; index2 = checked(index2 + 1))
+                for (int index2 = 0; index2 <= checked(simtraObjectList.Count - 1); index2 = checked(index2 + 1))
                 {
                     simtraObjectList[index2].Psi = numArray2[index2];
                     simtraObjectList[index2].Theta = numArray3[index2];

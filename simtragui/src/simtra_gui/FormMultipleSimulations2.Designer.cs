@@ -670,7 +670,7 @@ namespace simtra_gui
 
 			// This call is required by the Windows Form Designer.
 			InitializeComponent();
-			if ((dir ?? "") != (string.Empty ?? "")) {
+			if ((dir ?? "") != string.Empty) {
 				addInputFolder(dir);
 			}
 		}

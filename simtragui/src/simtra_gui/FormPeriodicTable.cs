@@ -330,9 +330,8 @@ namespace simtra_gui
 				string text = Type;
 				if (Operators.CompareString(text, "Number", true) == 0)
 				{
-					int num = this.pt.Nel - 1;
 					int num2 = 0;
-					while (num2 <= num)
+					while (num2 <= this.pt.Nel - 1)
 					{
 						this.buttonsPT[num2].Text = Conversions.ToString(this.pt.EData[num2].number);
 						num2++;
@@ -340,9 +339,8 @@ namespace simtra_gui
 				}
 				else if (Operators.CompareString(text, "Letter", true) == 0)
 				{
-					int num2 = this.pt.Nel - 1;
 					int i = 0;
-					while (i <= num2)
+					while (i <= this.pt.Nel - 1)
 					{
 						this.buttonsPT[i].Text = this.pt.EData[i].symbol;
 						i++;
@@ -359,9 +357,8 @@ namespace simtra_gui
 		{
 			checked
 			{
-				int nel = this.pt.Nel;
 				int i = 1;
-				while (i <= nel)
+				while (i <= this.pt.Nel)
 				{
 					this.buttonsPT[i - 1].BackColor = this.getcolor(i);
 					i++;
@@ -383,12 +380,11 @@ namespace simtra_gui
 				{
 					double num2 = Conversions.ToDouble("500");
 					double num3 = Conversions.ToDouble("600");
-					double num4 = num;
-					if (num4 < num2)
+					if (num < num2)
 					{
 						color = Color.Blue;
 					}
-					else if (num4 < num3)
+					else if (num < num3)
 					{
 						color = Color.Yellow;
 					}
@@ -399,8 +395,7 @@ namespace simtra_gui
 				}
 				else if (Operators.CompareString("group", "group", true) == 0)
 				{
-					int num5 = T;
-					switch (num5)
+					switch (T)
 					{
 					case 1:
 					case 6:
@@ -469,15 +464,15 @@ namespace simtra_gui
 					// Atomic numbers outside every case and range listed, such as 117 and 118,
 					// fall back to the system control colour.
 					default:
-						if (num5 >= 21 && num5 <= 30 || (num5 >= 39 && num5 <= 48 || (num5 >= 72 && num5 <= 80 || (num5 >= 104 && num5 <= 112))))
+						if (T >= 21 && T <= 30 || (T >= 39 && T <= 48 || (T >= 72 && T <= 80 || (T >= 104 && T <= 112))))
 						{
 							color = ColorTranslator.FromOle(65535);
 						}
-						else if (num5 >= 57 && num5 <= 71)
+						else if (T >= 57 && T <= 71)
 						{
 							color = ColorTranslator.FromOle(33023);
 						}
-						else if (num5 >= 89 && num5 <= 103)
+						else if (T >= 89 && T <= 103)
 						{
 							color = ColorTranslator.FromOle(33023);
 						}

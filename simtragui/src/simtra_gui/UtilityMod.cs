@@ -1063,9 +1063,9 @@ namespace simtra_gui
 						if (partiallyPerforated)
 						{
 							int UB = Information.UBound(fields);
-							for (int ii_redundant = 3; ii_redundant <= UB; ii_redundant++)
+							for (int k = 3; k <= UB; k++)
 							{
-								keepdata = fields[ii_redundant];
+								keepdata = fields[k];
 								if (Operators.CompareString(keepdata, "N", true) == 0)
 								{
 									saveN = true;

@@ -197,7 +197,7 @@ namespace simtradraw
             // drawSolidCircle instead of the quad strip below.
             if (SmallRadius == 0)
             {
-                for (int i = 0, end = localVertices.Count - 1, step = 1; i <= end; i += step)
+                for (int i = 0; i <= localVertices.Count - 1; i++)
                 {
                     indicesTriangles.Add(i);
                     indicesWireFrame.Add(i);
@@ -207,7 +207,7 @@ namespace simtradraw
             // Each step joins vertex i and i+1 on the first ring to the matching pair on the
             // second ring, forming two triangles. That gives 6 indices per gap and dotsPerCircle-1
             // gaps.
-            for (int i = 0, end = dotsPerCircle - 2, step = 1; i <= end; i += step)
+            for (int i = 0; i <= dotsPerCircle - 2; i++)
             {
                 indicesTriangles.Add(i);
                 indicesTriangles.Add(i + 1);
@@ -230,9 +230,9 @@ namespace simtradraw
 
 
             //Add wireframe indices
-            for (int j = 0, end = numberOfCircles - 1, step = 1; j <= end; j += step)
+            for (int j = 0; j <= numberOfCircles - 1; j++)
             {
-                for (int i = 0, end1 = dotsPerCircle - 1, step1 = 1; i <= end1; i += step1)
+                for (int i = 0; i <= dotsPerCircle - 1; i++)
                 {
                     indicesWireFrame.Add(j * dotsPerCircle + i);
                 }
@@ -263,7 +263,7 @@ namespace simtradraw
                 GL.End();
 
                 GL.Begin(PrimitiveType.LineLoop);
-                for (int k = 1, end = indicesWireFrame.Count - 1, step = 1; k <= end; k += step)
+                for (int k = 1; k <= indicesWireFrame.Count - 1; k++)
                 {
 
                     GL.Vertex3(localVertices[indicesWireFrame[k]]);
@@ -274,7 +274,7 @@ namespace simtradraw
             if (SmallRadius == 0 && Dtheta != 180)
             {
                 GL.Begin(PrimitiveType.LineLoop);
-                for (int k = 0, end = indicesWireFrame.Count - 1, step = 1; k <= end; k += step)
+                for (int k = 0; k <= indicesWireFrame.Count - 1; k++)
                 {
                     GL.Vertex3(localVertices[indicesWireFrame[k]]);
                 }
@@ -292,7 +292,7 @@ namespace simtradraw
             }
             // i carries on across rings, so the second ring starts where the first one stopped.
             int i = 0;
-            for (int j = 1, end3 = numberOfCircles, step2 = 1; j <= end3; j += step2)
+            for (int j = 1; j <= numberOfCircles; j++)
             {
                 GL.Begin(type);
                 while (i < j * dotsPerCircle)

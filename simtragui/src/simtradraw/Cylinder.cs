@@ -132,7 +132,7 @@ namespace simtradraw
             double vertHeight = Height / (numberOfCircles - 1); //Calc vertical diff between each circle
             //Circle normalized to (0,0,0)
             List<Vector3d> localCircle = calcCircleVertices(a, b, Radius, Dtheta);
-            for (int k = 0, end = numberOfCircles - 1, step = 1; k <= end; k += step)
+            for (int k = 0; k <= numberOfCircles - 1; k++)
             {
                 foreach (Vector3d v in localCircle)//Trans circle to new position
                 {
@@ -159,7 +159,7 @@ namespace simtradraw
             indicesWireFrame = new List<int>();
             // The second ring starts at (numberOfCircles-1)*dotsPerCircle. Each gap on the rim
             // becomes two triangles between the first and last ring.
-            for (int i = 0, end = dotsPerCircle - 2, step = 1; i <= end; i += step)
+            for (int i = 0; i <= dotsPerCircle - 2; i++)
             {
                 indicesTriangles.Add(i);
                 indicesTriangles.Add(i + 1);
@@ -181,9 +181,9 @@ namespace simtradraw
 
 
             //Add wireframe indices
-            for (int j = 0, end = numberOfCircles - 1, step = 1; j <= end; j += step)
+            for (int j = 0; j <= numberOfCircles - 1; j++)
             {
-                for (int i = 0, end1 = dotsPerCircle - 1, step1 = 1; i <= end1; i += step1)
+                for (int i = 0; i <= dotsPerCircle - 1; i++)
                 {
                     indicesWireFrame.Add(j * dotsPerCircle + i);
                 }
@@ -205,7 +205,7 @@ namespace simtradraw
             // i is shared across rings, so each pass draws the next block of dotsPerCircle
             // wireframe indices.
             int i = 0;
-            for (int j = 1, end = numberOfCircles, step = 1; j <= end; j += step)
+            for (int j = 1; j <= numberOfCircles; j++)
             {
                 GL.Begin(type);
                 while (i < j * dotsPerCircle)
