@@ -110,22 +110,7 @@ namespace simtradraw
             CalcLocalVertices();
             setIndices();
 
-            // A full azimuth (Dphi 180) closes each circle with an extra index back to vertex 1,
-            // which gives the top fan one more entry. Example: dotsPerCircle 361 gives
-            // lastIndexTopFan 362.
-            if (Dphi == 180)
-            {
-                lastIndexTopFan = dotsPerCircle + 1;
-                // Each band between adjacent circles contributes 6 indices per quad. For a full
-                // circle there are dotsPerCircle quads, because of the wrap-around pair; otherwise
-                // there are dotsPerCircle - 1.
-                lastIndexLatCircles = lastIndexTopFan + ((numberOfLatitudeCircles - 1) * dotsPerCircle) * 6;
-            }
-            else
-            {
-                lastIndexTopFan = dotsPerCircle;
-                lastIndexLatCircles = lastIndexTopFan + ((numberOfLatitudeCircles - 1) * (dotsPerCircle - 1)) * 6;
-            }
+            calcIndexBounds();
         }
 
         public Sphere(double x, double y, double z, double phi, double theta, double psi, double radius, double dtheta, double dphi, string name)
@@ -149,16 +134,7 @@ namespace simtradraw
             CalcLocalVertices();
             setIndices();
 
-            if (Dphi == 180)
-            {
-                lastIndexTopFan = dotsPerCircle + 1;
-                lastIndexLatCircles = lastIndexTopFan + ((numberOfLatitudeCircles - 1) * dotsPerCircle) * 6;
-            }
-            else
-            {
-                lastIndexTopFan = dotsPerCircle;
-                lastIndexLatCircles = lastIndexTopFan + (numberOfLatitudeCircles - 1) * (dotsPerCircle - 1) * 6;
-            }
+            calcIndexBounds();
 
 
 
@@ -231,23 +207,20 @@ namespace simtradraw
             CalcLocalVertices();
             setIndices();
 
-            if (Dphi == 180)
-            {
-                lastIndexTopFan = dotsPerCircle + 1;
-                lastIndexLatCircles = lastIndexTopFan + ((numberOfLatitudeCircles - 1) * dotsPerCircle) * 6;
-            }
-            else
-            {
-                lastIndexTopFan = dotsPerCircle;
-                lastIndexLatCircles = lastIndexTopFan + ((numberOfLatitudeCircles - 1) * (dotsPerCircle - 1)) * 6;
-            }
+            calcIndexBounds();
         }
 
         private void calcIndexBounds()
         {
+            // A full azimuth (Dphi 180) closes each circle with an extra index back to vertex 1,
+            // which gives the top fan one more entry. Example: dotsPerCircle 361 gives
+            // lastIndexTopFan 362.
             if (Dphi == 180)
             {
                 lastIndexTopFan = dotsPerCircle + 1;
+                // Each band between adjacent circles contributes 6 indices per quad. For a full
+                // circle there are dotsPerCircle quads, because of the wrap-around pair; otherwise
+                // there are dotsPerCircle - 1.
                 lastIndexLatCircles = lastIndexTopFan + ((numberOfLatitudeCircles - 1) * dotsPerCircle) * 6;
             }
             else
