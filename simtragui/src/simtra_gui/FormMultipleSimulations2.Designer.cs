@@ -702,11 +702,8 @@ namespace simtra_gui
 		private void FormMultipleSimulations_Load(System.Object sender, System.EventArgs e)
 		{
 			LabelStatus.Text = string.Empty;
-			LabelSkippedFiles.Text = string.Empty;
-			LabelQueuedFiles.Text = string.Empty;
-			LabelCompletedFiles.Text = string.Empty;
-			LabelRuntime.Text = string.Empty;
 
+			// The counters and the run time are set by updateInputFiles.
 			updateInputFiles();
 			ButtonCancel.Enabled = false;
 		}
