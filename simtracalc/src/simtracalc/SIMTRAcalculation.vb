@@ -422,6 +422,7 @@ Public Module SIMTRAcalculation
         f_wand_NRksi = New Integer(-1, -1, -1) {}
         f_trans_NRksi = New Integer(-1, -1, -1) {}
 
+        racetrackType = -10
         bestandRaceTrack = String.Empty
         bestandSRIM = String.Empty
         outputpad = String.Empty
@@ -461,7 +462,7 @@ Public Module SIMTRAcalculation
                             ' single spaces, so runs of spaces or tabs in the path are lost.
                             If parts.Length > 2 Then
                                 For k As Integer = 1 To UBound(parts)
-                                    outputpad = outputpad & " " & parts(k)
+                                    outputpad = outputpad & If(k > 1, " ", "") & parts(k)
                                 Next
                             Else
                                 outputpad = parts(1)
@@ -1141,8 +1142,14 @@ exitFunction:
                         idx = args.Count
                     End Try
                 Case "-b", "--base"
-                    result.Add("--base", args(idx + 1)) ' The next argument contains the value
-                    idx = idx + 2
+                    Try
+                        result.Add("--base", args(idx + 1)) ' The next argument contains the value
+                        idx = idx + 2
+
+                    Catch ex As Exception
+                        MsgBox("no base folder given")
+                        idx = args.Count
+                    End Try
 
                 Case Else
                     ' An unrecognised argument is stored with the value "0", and parsing stops
