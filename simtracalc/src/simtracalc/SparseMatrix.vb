@@ -18,16 +18,16 @@ Public Class SparseMatrix
         _rows = New Dictionary(Of Integer, Dictionary(Of Integer, Integer))
     End Sub
 
-    ' Increase a value in the table by one
+    ' Increase a value in the table by the given amount
     Public Sub IncreaseAt(ByVal row As Integer, ByVal col As Integer, ByVal value As Integer)
 
         ' Get the column
         Dim Column As New Dictionary(Of Integer, Integer)
         ' When the row is missing TryGetValue leaves Column as Nothing, so a new dictionary is
-        ' made; the first hit on a cell stores 1.
+        ' made; the first hit on a cell stores the given amount.
         If Not _rows.TryGetValue(row, Column) Then
             Column = New Dictionary(Of Integer, Integer)
-            Column.Add(col, 1)
+            Column.Add(col, value)
             _rows.Add(row, Column)
             Return
         End If
@@ -35,12 +35,12 @@ Public Class SparseMatrix
         ' Find the cell
         Dim cell As Integer
         If Not Column.TryGetValue(col, cell) Then
-            Column.Add(col, 1)
+            Column.Add(col, value)
             Return
         End If
 
         ' Increase the cell
-        Column(col) += 1
+        Column(col) += value
     End Sub
 
     'print the list of cells to the screen
