@@ -605,7 +605,7 @@ Module moduleConfiguratie
                 ttt = (y0 - y_r) / n_y 'tijd tot het snijpunt met vlak
                 If ttt > 0 And ttt < s Then
                     doelwit = 1
-                    vlak = 4
+                    vlak = 5
                     s = ttt
                     ksi = n_y
                 End If
@@ -806,7 +806,7 @@ Module moduleConfiguratie
 
         Select Case doelwit
             Case 1
-                If saveChamberIndiData Then '"Individual particle" data from the chamber walls are saved.
+                If saveChamberIndiData AndAlso vlak > 0 Then '"Individual particle" data from the chamber walls are saved.
                     Dim VasteData() As Double = _
                         {deeltjeNr, startpos_x, startpos_y, startpos_z, pos_x, pos_y, pos_z, pos_a, pos_b, pos_c, E_lab, ksi, aantalBotsingen, afgelegdeWeg, totaleVerstrooiingshoek, reisTijd}
                     chamberWallIndividualData(vlak - 1).Add(VasteData)
