@@ -154,6 +154,11 @@ Public Module ModuleData
                 ReDim Hcham(0)
                 ReDim Hcham(0)(Ncham_x - 1, Ncham_y - 1, 6)
                 ReDim Hrho(Ncham_rho - 1, 6)           ' Op dit albild worden alle interessante data verzameld. Het volgt de structuur van de overige Hcham vlakken. ncham =rho_max/delta_rho_monitor.
+                chamberWallNames = {"monitor"}
+                ' One list per face (1 to 8), since every face hit is recorded; only the monitor is written.
+                For p = 0 To 7
+                    chamberWallIndividualData.Add(New List(Of Double())())
+                Next
         End Select
         '_________________________________Deponeerde deeltjes aan de magnetron (lees: BESPUTTERDE deeltjes)__________________________________________________________________________
         If sourceType = 1 Or sourceType = 2 Or sourceType = 3 Then '2de Optie : Besputterde deeltjes
@@ -478,6 +483,8 @@ Public Module ModuleData
             ReDim Preserve banen(M_banen)
             pathAcc = Path.Combine(SIMTRAcalculation.outputpad, "trajectories.txt")
             writeTrajectoryData(pathAcc, append)
+            ReDim banen(Nsim)
+            index_banen = 0
         End If
 
         '------------------------------------------Objects in the room-----------------------------------------------------
