@@ -79,7 +79,7 @@ Public Structure oppervlakparameters
             ' codes 1 and 3 add N1 and N2.
             naarstring &= 1 & d & op.N1 & d & op.N2 & vbNewLine
         ElseIf Not op.opslaanDepositie And op.saveIndividualParticleData Then
-            naarstring &= 2
+            naarstring &= 2 & vbNewLine
         ElseIf op.opslaanDepositie And op.saveIndividualParticleData Then
             naarstring &= 3 & d & op.N1 & d & op.N2 & vbNewLine
 
