@@ -1437,8 +1437,16 @@ namespace simtracalc
                 }
                 else if (arg == "-b" || arg == "--base")
                 {
-                    argDictionary.Add("--base", args[i + 1]);
-                    i = i + 2;
+                    try
+                    {
+                        argDictionary.Add("--base", args[i + 1]);
+                        i = i + 2;
+                    }
+                    catch (Exception)
+                    {
+                        Interaction.MsgBox("no base folder given", MsgBoxStyle.OkOnly);
+                        i = i + 2;
+                    }
                 }
                 else
                 {

@@ -123,6 +123,22 @@ namespace simtracalc.Tests
         }
 
         [Fact]
+        public void Base_option_without_its_folder_is_told_and_keeps_the_other_options()
+        {
+            // simtra_cmd --input in.sin --base: a message box says so, where the missing value ended the program
+            var presser = new System.Threading.Thread(() =>
+            {
+                while (System.Windows.Forms.Application.OpenForms.Count == 0) System.Threading.Thread.Sleep(100);
+                var box = System.Windows.Forms.Application.OpenForms[0];
+                box.BeginInvoke((Action)(() => { foreach (var c in box.Controls) (c as System.Windows.Forms.Button)?.PerformClick(); }));
+            }) { IsBackground = true };
+            presser.Start();
+            var options = SIMTRAcalculation.ParseCmdLineArgs(new[] { "simtra_cmd.exe", "--input", "in.sin", "--base" });
+            presser.Join();
+            Assert.Equal("in.sin", Assert.Single(options).Value);
+        }
+
+        [Fact]
         public void Constant_energy_run_starts_every_particle_at_that_energy()
         {
             Assert.True(Run(out string output, out string log, "energyDistribution constant", "sputteredEnergy 5"), log);
