@@ -239,8 +239,7 @@ namespace simtracalc
         }
 
         /// <summary>
-        /// A missing row or column starts its count at 1 and an existing one goes up by 1. The
-        /// value argument is not read, so each call adds exactly one hit.
+        /// A missing row or column starts its count at value and an existing one goes up by value.
         /// </summary>
         public void IncreaseAt(int row, int col, int value)
         {
@@ -250,7 +249,7 @@ namespace simtracalc
             if (!_rows.TryGetValue(row, out currentRow))
             {
                 currentRow = new Dictionary<int, int>();
-                currentRow.Add(col, 1);
+                currentRow.Add(col, value);
                 _rows.Add(row, currentRow);
                 return;
             }
@@ -258,11 +257,11 @@ namespace simtracalc
             int val;
             if (!currentRow.TryGetValue(col, out val))
             {
-                currentRow.Add(col, 1);
+                currentRow.Add(col, value);
                 return;
             }
 
-            currentRow[col] += 1;
+            currentRow[col] += value;
         }
 
         public void Print()
