@@ -124,11 +124,9 @@ namespace simtracalc
                 int j;
                 lengte = checked(i0 + i1 - 2 * ih);
                 geefschillen = new int[checked(lengte + 1)];
-                var loopTo2 = checked(i0 - ih);
-                for (i = 0; i <= loopTo2; i++)
+                for (i = 0; i <= checked(i0 - ih); i++)
                     geefschillen[i] = checked(i0 - i);
-                var loopTo3 = checked(i1 - ih);
-                for (i = 1; i <= loopTo3; i++)
+                for (i = 1; i <= checked(i1 - ih); i++)
                 {
                     checked
                     {

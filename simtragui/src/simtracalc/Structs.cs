@@ -39,12 +39,9 @@ namespace simtracalc
                 // surface is copied through oppervlakparameters.copy so its own arrays are not
                 // shared either.
                 copy.vlakkenPar = new oppervlakparameters[(Information.UBound(a.vlakkenPar, 1) + 1)];
-                int upper = Information.UBound(a.vlakkenPar, 1);
-                int i = 0;
-                while ((i <= upper))
+                for (int i = 0; i <= Information.UBound(a.vlakkenPar, 1); i++)
                 {
                     copy.vlakkenPar[i] = oppervlakparameters.copy(a.vlakkenPar[i]);
-                    i = (i + 1);
                 }
             }
 
@@ -53,12 +50,9 @@ namespace simtracalc
             if ((a.param != null))
             {
                 copy.param = new double[(Information.UBound(a.param, 1) + 1)];
-                int upper = Information.UBound(a.param, 1);
-                int i = 0;
-                while ((i <= upper))
+                for (int i = 0; i <= Information.UBound(a.param, 1); i++)
                 {
                     copy.param[i] = a.param[i];
-                    i = (i + 1);
                 }
             }
 
@@ -78,13 +72,10 @@ namespace simtracalc
                 result = (result + "0\r\n");
             // This writes every surface in array order, right after the MaxAf line. vlakkenPar is
             // not null-checked here, unlike in copy.
-            int upper = Information.UBound(vP.vlakkenPar, 1);
-            int i = 0;
-            while ((i <= upper))
+            for (int i = 0; i <= Information.UBound(vP.vlakkenPar, 1); i++)
             {
                 oppervlakparameters op = vP.vlakkenPar[i];
                 result = (result + oppervlakparameters.naarstring(op, d));
-                i = (i + 1);
             }
 
             return result;
@@ -118,12 +109,9 @@ namespace simtracalc
             this.r2 = new[] { r2[0], r2[1], r2[2] };
             this.r3 = new[] { r3[0], r3[1], r3[2] };
             this.param = new double[(Information.UBound(param, 1) + 1)];
-            int upper = Information.UBound(param, 1);
-            int i = 0;
-            while ((i <= upper))
+            for (int i = 0; i <= Information.UBound(param, 1); i++)
             {
                 this.param[i] = param[i];
-                i = (i + 1);
             }
 
             this.opslaanDepositie = opslaanDepositie;
@@ -157,12 +145,9 @@ namespace simtracalc
             if ((a.param != null))
             {
                 copy.param = new double[(Information.UBound(a.param, 1) + 1)];
-                int upper = Information.UBound(a.param, 1);
-                int i = 0;
-                while ((i <= upper))
+                for (int i = 0; i <= Information.UBound(a.param, 1); i++)
                 {
                     copy.param[i] = a.param[i];
-                    i = (i + 1);
                 }
             }
 
@@ -193,12 +178,9 @@ namespace simtracalc
             // Every element but the last is followed by the separator, and the last one ends the
             // line. With a param length of 3, for example, indices 0 and 1 are written here and
             // index 2 is written below.
-            int upper = (Information.UBound(op.param, 1) - 1);
-            int i = 0;
-            while ((i <= upper))
+            for (int i = 0; i <= Information.UBound(op.param, 1) - 1; i++)
             {
                 result = (result + (Conversions.ToString(op.param[i]) + d));
-                i = (i + 1);
             }
 
             result = (result + (Conversions.ToString(op.param[Information.UBound(op.param, 1)]) + "\r\n"));
