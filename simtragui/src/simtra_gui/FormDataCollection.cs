@@ -35,9 +35,21 @@ namespace simtra_gui
         {
             foreach (SimtraObject simtraObject in UtilityMod.listOfAllSimtraObjects)
             {
-                // The box takes cm², surfaces store m²: 25 cm² × 0.0001 = 0.0025 m².
+                // The box takes cm², surfaces store m²: 25 cm² × 0.0001 = 0.0025 m². Deposition is
+                // turned on with the ticked quantities, as Clear all turns it off.
                 foreach (Surface surface in simtraObject.getSurfaces)
+                {
                     surface.setMeshSize(mesh_size * 0.0001d);
+                    surface.saveDep = true;
+                    surface.SaveN = CheckBoxN.Checked;
+                    surface.SaveEnergy = CheckBoxE.Checked;
+                    surface.SaveColl = CheckBoxColl.Checked;
+                    surface.SaveCosIncidence = CheckBoxCos.Checked;
+                    surface.SaveScatAngle = CheckBoxScat.Checked;
+                    surface.SavePathLength = CheckBoxPath.Checked;
+                    surface.SaveLaunchHit = CheckBoxLaunchHit.Checked;
+                    surface.SaveTimeOfFlight = CheckBoxFlight.Checked;
+                }
             }
 
             Interaction.MsgBox("Data collection options successfully set to all surfaces", MsgBoxStyle.OkOnly);

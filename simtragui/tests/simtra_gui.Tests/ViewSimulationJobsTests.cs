@@ -368,10 +368,14 @@ namespace simtra_gui.Tests
             List<Surface> surfaces = UtilityMod.listOfAllSimtraObjects.SelectMany(o => o.getSurfaces).ToList();
 
             form.TboxMeshSize.Text = "25";
+            form.CheckBoxE.Checked = true;
+            form.CheckBoxFlight.Checked = true;
             form.Button1.PerformClick();
             // 25 cm² gives 5 cm cells: 8 x 8 on a 40 cm wall, 1 x 1 on the 6 cm target.
             Assert.Equal(new[] { 8, 8 }, new[] { surfaces[0].N1, surfaces[0].N2 });
             Assert.Equal(new[] { 1, 1 }, new[] { surfaces.Last().N1, surfaces.Last().N2 });
+            // Deposition is saved with the ticked quantities only.
+            Assert.All(surfaces, s => Assert.Equal(new[] { true, false, true, true }, new[] { s.saveDep, s.SaveN, s.SaveEnergy, s.SaveTimeOfFlight }));
 
             // Clear all turns data collection off; the cell counts fall back to their least, 1.
             surfaces.ForEach(s => s.saveDep = true);
