@@ -274,8 +274,9 @@ namespace simtra_gui
         }
 
         /// <summary>
-        /// Maps a checklist row to an object. When magnetrons exist, row 0 is listOfMagnetrons[0]
-        /// and row n is listOfDummyObjects[n - 1]. Otherwise rows map directly to dummy objects.
+        /// Maps a checklist row to an object. When m magnetrons exist, row n below m is
+        /// listOfMagnetrons[n] and row n from m on is listOfDummyObjects[n - m]. Otherwise rows map
+        /// directly to dummy objects.
         /// The mapping depends on the order UpdateCLBoxAppliesTo adds the items.
         /// </summary>
         private void CheckLBoxAppliesTo_SelectedIndexChanged(object sender, EventArgs e)
@@ -285,7 +286,7 @@ namespace simtra_gui
             SimtraObject simtraObject;
             if (UtilityMod.listOfMagnetrons.Count != 0)
             {
-                simtraObject = this.CLBoxAppliesToObjects.SelectedIndex != 0 ? UtilityMod.listOfDummyObjects[checked(this.CLBoxAppliesToObjects.SelectedIndex - 1)] : UtilityMod.listOfMagnetrons[0];
+                simtraObject = this.CLBoxAppliesToObjects.SelectedIndex >= UtilityMod.listOfMagnetrons.Count ? UtilityMod.listOfDummyObjects[checked(this.CLBoxAppliesToObjects.SelectedIndex - UtilityMod.listOfMagnetrons.Count)] : UtilityMod.listOfMagnetrons[this.CLBoxAppliesToObjects.SelectedIndex];
             }
             else
             {

@@ -273,6 +273,29 @@ namespace simtra_gui.Tests
             Assert.Equal(3, movement.LBoxMovements.Items.Count);
         }
 
+        /// <summary>With two sources, the Applies-to rows are both sources, then the dummy object.</summary>
+        [Fact]
+        public void Movement_AppliesToRowsOfASecondSourceAndADummy_GetTheMovement()
+        {
+            string dir = NewDocument(100);
+            Magnetron second = Gui.PlanarMagnetron("second", new List<Surface> { new Circle(0, 0, 0, 0, 0, 0, 0.03, 180, "target") }, Path.Combine(dir, "racetrack.txt"), 100);
+            SimtraObject plate = new SimtraObject("plate", 0, 0, 0.3, 0, 0, 0, new List<Surface> { new simtradraw.Rectangle(0, 0, 0, 0, 0, 0, 0.1, 0.1, "front") });
+            UtilityMod.listOfAllSimtraObjects.AddRange(new SimtraObject[] { second, plate });
+            Main.UpdateMainWindow();
+            FormMovement2 movement = UtilityMod.frmMovement;
+            Main.MovementToolStripMenuItem.PerformClick();
+            movement.ContinuousToolStripMenuItem.PerformClick();
+            Movement rotation = UtilityMod.listOfMovements[0];
+            foreach (int row in new[] { 1, 2 })
+            {
+                movement.CLBoxAppliesToObjects.SelectedIndex = row;
+                Press(movement.CLBoxAppliesToObjects, Keys.Space);
+                WaitFor(() => rotation.AppliesTo.Count == row, 5);
+            }
+            Assert.Equal(new SimtraObject[] { second, plate }, rotation.AppliesTo);
+            Assert.Empty(UtilityMod.listOfMagnetrons[0].ListOfMovements);
+        }
+
         [Fact]
         public void Overview_TypedValuesAndFlagsGoToTheChamberAndTheSource_SourceButtonsOpenTheDesigner()
         {
