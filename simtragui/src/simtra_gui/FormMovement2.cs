@@ -1043,8 +1043,8 @@ namespace simtra_gui
                 enumerator2.Dispose();
             }
             // The time step is chosen so each IncreaseDelta advances the main movement by one file
-            // step: speed × TimeStep = FileStepSize. Example: a step of 10° at 5°/s gives 2 s. A
-            // speed of zero gives an infinite or NaN step.
+            // step: speed × TimeStep = FileStepSize. Example: a step of 10° at 5°/s gives 2 s.
+            // saveStepFiles refuses a speed of zero.
             this.timeStep = this.mainMovement.FileStepSize / this.mainMovement.Speed;
             List<SimtraObject>.Enumerator enumerator3 = simtraObjectList.GetEnumerator();
             try
@@ -1218,8 +1218,8 @@ namespace simtra_gui
         }
 
         /// <summary>
-        /// When exactly one movement exists, it is made main before validation. A limit or step
-        /// size of zero is rejected before the division.
+        /// When exactly one movement exists, it is made main before validation. A limit, step size
+        /// or speed of zero is rejected before the division.
         /// </summary>
         internal bool saveStepFiles(ref string dir, [Optional][DefaultParameterValue(null)] ref List<string> inputfiles)
         {
@@ -1232,9 +1232,9 @@ namespace simtra_gui
             {
                 int num = (int)Interaction.MsgBox((object)"Set one of the defined movements as Main movement.", MsgBoxStyle.OkOnly, (object)null);
             }
-            else if (this.mainMovement.Limit == 0.0 | this.mainMovement.FileStepSize == 0.0)
+            else if (this.mainMovement.Limit == 0.0 | this.mainMovement.FileStepSize == 0.0 | this.mainMovement.Speed == 0.0)
             {
-                int num = (int)Interaction.MsgBox((object)"No valid limit and/or stepsize given for main movement.", MsgBoxStyle.OkOnly, (object)null);
+                int num = (int)Interaction.MsgBox((object)"No valid limit, speed and/or stepsize given for main movement.", MsgBoxStyle.OkOnly, (object)null);
             }
             else
             {

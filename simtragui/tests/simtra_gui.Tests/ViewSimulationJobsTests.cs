@@ -244,6 +244,12 @@ namespace simtra_gui.Tests
             movement.ButtonPlay.PerformClick();
             Assert.Equal(Matrix4d.Identity, source.MovementMatrix);
 
+            // At a speed of zero Create files writes no step file.
+            Type(movement.TBoxSpeed, "0");
+            movement.ButtonCreateFiles.PerformClick();
+            Assert.Empty(Directory.Exists(output) ? Directory.GetFiles(output, "step*.sin") : new string[0]);
+            Type(movement.TBoxSpeed, "10");
+
             // Create files: the start and one file per 30° step; in step 1 the source has turned
             // +30° about the axis (position, and orientation phi theta psi), and the movement is
             // reset afterwards, as Stop does.
