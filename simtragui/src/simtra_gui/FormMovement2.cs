@@ -1170,8 +1170,10 @@ namespace simtra_gui
                     enumerator5.Dispose();
                 }
                 str1 = UtilityMod.checkInput(UtilityMod.vacuumChamber, UtilityMod.listOfMagnetrons, UtilityMod.listOfDummyObjects);
-                if (StringType.StrCmp(str1, string.Empty, true) == 0)
-                    return false;
+                // A refused step writes no file; its poses are still restored below before the
+                // method returns false.
+                bool stepRefused = StringType.StrCmp(str1, string.Empty, true) == 0;
+                if (!stepRefused)
                 try
                 {
                     // Pads the step number to four digits. Examples: 7 gives step0007.sin, 42
@@ -1210,6 +1212,11 @@ namespace simtra_gui
                     simtraObjectList[index2].X = vector3dArray[index2].X;
                     simtraObjectList[index2].Y = vector3dArray[index2].Y;
                     simtraObjectList[index2].Z = vector3dArray[index2].Z;
+                }
+                if (stepRefused)
+                {
+                    this.resetObjectPositions();
+                    return false;
                 }
             }
             // The movements start from the objects' own poses again, as after Stop.
