@@ -1979,15 +1979,15 @@ namespace simtra_gui
         {
             SimtraObject importedObject = null;
             string[] files = new string[0];
-            // The shared log is reset so that errors from earlier actions do not count as failures
-            // of this import.
-            UtilityMod.log = new StringBuilder();
             if (UtilityMod.BrowseToOpenSimtraFile(ref files, "dummy"))
             {
                 // Each file is imported on its own. A failure is reported, but the remaining files
                 // are still tried.
                 foreach (string file in files)
                 {
+                    // The shared log is reset so that errors from earlier actions or files do not
+                    // count as failures of this file.
+                    UtilityMod.log = new StringBuilder();
                     importedObject = UtilityMod.ImportDummyObject(file, ref UtilityMod.log);
                     if (UtilityMod.log.ToString() == string.Empty)
                     {

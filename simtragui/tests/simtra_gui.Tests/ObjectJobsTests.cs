@@ -373,6 +373,18 @@ namespace simtra_gui.Tests
             }
         }
 
+        /// <summary>Of two dummy files imported together, the one that reads is added after the one that fails.</summary>
+        [Fact]
+        public void DummyImport_OfTwoFiles_AddsTheGoodOneAfterABadOne()
+        {
+            string bad = Path.Combine(dir, "bad.sdo"), good = Path.Combine(dir, "good.sdo");
+            File.WriteAllText(bad, "dummyObject\n");
+            File.WriteAllText(good, new SimtraObject("plate", 0, 0, 0.3, 0, 0, 0, new List<Surface> { new Rectangle(0, 0, 0, 0, 0, 0, 0.1, 0.1, "front") }).ToString());
+            using (new User(("Select the simtra object file", FileName("\"" + bad + "\" \"" + good + "\"")), ("Uh oh...", Press("OK"))))
+                Main.DummyToolStripMenuItem.PerformClick();
+            Assert.Equal("plate", Assert.Single(UtilityMod.listOfAllSimtraObjects).Name);
+        }
+
         /// <summary>
         /// A planar magnetron made with the template and the target and transport settings, saved
         /// (toolbar Save, then Geometry > Save as under a new name), added, and imported back
