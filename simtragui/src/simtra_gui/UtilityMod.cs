@@ -1518,26 +1518,26 @@ namespace simtra_gui
 		}
 
 		/// <summary>
-		/// Returns the tokens of the next non-empty line, split on spaces and tabs with empty
+		/// Returns the tokens of the next non-blank line, split on spaces and tabs with empty
 		/// entries removed, so " a  b\t c" gives ["a","b","c"]. lineNr counts every physical line
 		/// read, including skipped blank ones, so logged numbers match the file. Returns null only
-		/// when the stream ends before a non-empty line is found.
+		/// when the stream ends before a non-blank line is found.
 		/// </summary>
 		internal static string[] readFields(ref System.IO.StreamReader sr, ref int lineNr)
 		{
 			string lineOfdata = string.Empty;
 			char[] poolOfChars = new char[] {' ', '\t'};
 
-			while (lineOfdata == string.Empty & !(sr.EndOfStream))
+			while (lineOfdata.Trim(poolOfChars) == string.Empty & !(sr.EndOfStream))
 			{
 				lineOfdata = sr.ReadLine();
 				lineNr = lineNr + 1;
 			}
 
 			string[] fields;
-			// An empty string here means the stream ran out while skipping blank lines. A line
-			// holding only spaces or tabs is not empty, so it yields an empty array, not null.
-			if (lineOfdata == string.Empty)
+			// A blank line here, empty or holding only spaces and tabs, means the stream ran out
+			// while skipping blank lines.
+			if (lineOfdata.Trim(poolOfChars) == string.Empty)
 			{
 				fields = null;
 			}

@@ -331,6 +331,14 @@ namespace simtra_gui.Tests
         }
 
         [Fact]
+        public void Open_SkipsLinesOfOnlySpacesAndTabs()
+        {
+            OpenChanged(lines => lines.SelectMany(line => new[] { line, " \t " }));
+            Assert.Equal(new[] { "magnetron", "plate" }, UtilityMod.listOfAllSimtraObjects.Skip(1).Select(o => o.Name));
+            Assert.Equal("spin", Assert.Single(UtilityMod.listOfMovements).Name);
+        }
+
+        [Fact]
         public void Open_FindsHydrogenBySymbol()
         {
             OpenChanged(lines => lines.Select(line => line.Replace("gasElement".PadRight(30) + "Ar", "gasElement".PadRight(30) + "H")));
