@@ -162,17 +162,22 @@ namespace simtra_gui.Tests
             return Process.Start(info);
         }
 
-        /// <summary>Runs xdotool (a minute at most) and gives its output: the windows it found.</summary>
+        /// <summary>Runs xdotool (a minute at most) and gives its output: the windows it found. A search
+        /// that meets a window as it closes ends with an X error (exit code 1) and is run again.</summary>
         private static string Xdotool(string arguments)
         {
-            ProcessStartInfo info = new ProcessStartInfo("timeout", "60 xdotool " + arguments);
-            info.UseShellExecute = false;
-            info.RedirectStandardOutput = true;
-            using (Process xdotool = Process.Start(info))
+            Stopwatch clock = Stopwatch.StartNew();
+            while (true)
             {
-                string found = xdotool.StandardOutput.ReadToEnd();
-                xdotool.WaitForExit();
-                return found;
+                ProcessStartInfo info = new ProcessStartInfo("timeout", (60 - (int)clock.Elapsed.TotalSeconds) + " xdotool " + arguments);
+                info.UseShellExecute = false;
+                info.RedirectStandardOutput = true;
+                using (Process xdotool = Process.Start(info))
+                {
+                    string found = xdotool.StandardOutput.ReadToEnd();
+                    xdotool.WaitForExit();
+                    if (xdotool.ExitCode != 1 || clock.Elapsed.TotalSeconds >= 59) return found;
+                }
             }
         }
 
